@@ -1544,8 +1544,9 @@ Public Class Form2
                     ' which is down the screen because rects maps the first index to Y. Otherwise
                     ' it runs along the second index. The shot goes one step past the newest hit
                     ' in the same direction. If that step would leave the board, the shot goes one
-                    ' step before the first hit instead. Example: hits (4,2),(5,2) aim at (6,2);
-                    ' hits (8,2),(9,2) aim at (7,2).
+                    ' step before the first hit instead, and the list is reversed so that it stays
+                    ' in line order. Example: hits (4,2),(5,2) aim at (6,2); hits (8,2),(9,2)
+                    ' become [(9,2),(8,2)] and aim at (7,2).
                     If listaTrafionych.Count > 1 Then
                         ' warunek aby jesli jest wiecej niz jeden na karb 
                         If listaTrafionych(0).X + 1 = listaTrafionych(1).X Or listaTrafionych(0).X - 1 = listaTrafionych(1).X Then
@@ -1556,6 +1557,7 @@ Public Class Form2
                                 If listaTrafionych(listaTrafionych.Count - 1).X + 1 > 9 Then
                                     'w prawo mamy przekroczenie w prawo 
                                     tmpx = listaTrafionych(0).X - 1
+                                    listaTrafionych.Reverse()
                                 Else
                                     tmpx = listaTrafionych(listaTrafionych.Count - 1).X + 1
                                 End If
@@ -1564,6 +1566,7 @@ Public Class Form2
                                 If listaTrafionych(listaTrafionych.Count - 1).X - 1 < 0 Then
                                     'w lewo mamy przekroczenie
                                     tmpx = listaTrafionych(0).X + 1
+                                    listaTrafionych.Reverse()
                                 Else
                                     tmpx = listaTrafionych(listaTrafionych.Count - 1).X - 1
                                 End If
@@ -1576,6 +1579,7 @@ Public Class Form2
                                 If listaTrafionych(listaTrafionych.Count - 1).Y + 1 > 9 Then
                                     'w dole mamy przekroczenie na dole
                                     tmpy = listaTrafionych(0).Y - 1
+                                    listaTrafionych.Reverse()
                                 Else
                                     tmpy = listaTrafionych(listaTrafionych.Count - 1).Y + 1
                                 End If
@@ -1584,17 +1588,18 @@ Public Class Form2
                                 If listaTrafionych(listaTrafionych.Count - 1).Y - 1 < 0 Then
                                     'przekroczenie
                                     tmpy = listaTrafionych(0).Y + 1
+                                    listaTrafionych.Reverse()
                                 Else
                                     tmpy = listaTrafionych(listaTrafionych.Count - 1).Y - 1
                                 End If
                             End If
                         End If
-                        ' If the aimed cell has already been fired at, that end of the line is
-                        ' closed. The list is reversed so the oldest hit becomes the newest, and
+                        ' If the aimed cell has already been fired at, or lies in a sunk ship's
+                        ' ring, that end of the line is closed. The list is reversed so the oldest hit becomes the newest, and
                         ' the step is recomputed from it in the opposite direction. Example: hits
                         ' (4,2),(5,2) with a miss at (6,2) become [(5,2),(4,2)] and the shot goes
                         ' to (3,2).
-                        If trafione.Contains(rects(tmpx, tmpy)) = True Or listapudlo.Contains(rects(tmpx, tmpy)) = True Then
+                        If trafione.Contains(rects(tmpx, tmpy)) = True Or listapudlo.Contains(rects(tmpx, tmpy)) = True Or listaZatopionych.Contains(New Point(tmpx, tmpy)) Then
                             'jesli mamy pudlo albo trafienie to zwróc na to ze to jest warunek ze mamy statek cały zatopiony a przy nim pudla nie trafionego 
                             'musimy odwrócić kolejność w naszej liście trafionych 
                             listaTrafionych.Reverse()
@@ -1622,7 +1627,7 @@ Public Class Form2
                                 End If
                             End If
                             'sprawdz czy przypadkiem powy¿sze nie stoi te¿ na pudle albo trafienie 
-                            If tmpx < 0 OrElse tmpx > 9 OrElse tmpy < 0 OrElse tmpy > 9 OrElse trafione.Contains(rects(tmpx, tmpy)) = True OrElse listapudlo.Contains(rects(tmpx, tmpy)) = True Then
+                            If tmpx < 0 OrElse tmpx > 9 OrElse tmpy < 0 OrElse tmpy > 9 OrElse trafione.Contains(rects(tmpx, tmpy)) = True OrElse listapudlo.Contains(rects(tmpx, tmpy)) = True OrElse listaZatopionych.Contains(New Point(tmpx, tmpy)) Then
                                 ' The reversed step has no edge clamp, so this test also catches a
                                 ' step off the board. OrElse short-circuits, so rects is never
                                 ' indexed with -1 or 10. The fallback is any random cell, and the
@@ -1668,7 +1673,7 @@ Public Class Form2
                     ' by Rectangle value, not by grid index.
                     forread = rects(punkt.X, punkt.Y)
                     If trafione.Contains(forread) = False And listapudlo.Contains(forread) = False Then
-                        Dim pointer = New Point(tmpx, tmpy)
+                        Dim pointer = punkt
                         Dim czymamy As Boolean = True
                         If listaZatopionych.Contains(pointer) Then
                             czymamy = False

@@ -26,13 +26,66 @@ Friend Module Pomocnik
         Wywolaj(obj, handler, obj, New MouseEventArgs(przycisk, 1, x, y, delta))
     End Sub
 
-    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
-    Function Czekaj(warunek As Func(Of Boolean), sekundy As Integer) As Boolean
+    ''' <summary>
+    ''' Runs the message loop (where this thread has forms) until the condition holds or the time
+    ''' is up.
+    ''' </summary>
+    Function Czekaj(warunek As Func(Of Boolean), sekundy As Integer, Optional petla As Boolean = True) As Boolean
         Dim koniec = DateTime.Now.AddSeconds(sekundy)
         While Not warunek() AndAlso DateTime.Now < koniec
-            Application.DoEvents()
+            If petla Then Application.DoEvents()
             Threading.Thread.Sleep(5)
         End While
         Return warunek()
     End Function
+    ''' <summary>
+    ''' Runs a test's UI on a thread of its own, with its own default form instances (My.Forms is
+    ''' per thread), and fails if it has not ended in time: a hanging game fails, not the run.
+    ''' </summary>
+    Sub NaWatku(akcja As Action, Optional sekundy As Integer = 120)
+        Dim blad As Exception = Nothing
+        Dim watek As New Threading.Thread(Sub()
+                                              Try
+                                                  akcja()
+                                              Catch ex As Exception
+                                                  blad = ex
+                                              End Try
+                                          End Sub)
+        watek.IsBackground = True
+        watek.SetApartmentState(Threading.ApartmentState.STA)
+        watek.Start()
+        Assert.True(watek.Join(sekundy * 1000), "the game did not end in " & sekundy & " s")
+        If blad IsNot Nothing Then Throw New Exception(blad.Message, blad)
+    End Sub
+
+    ''' <summary>The centre of cell (wiersz, kolumna) on a board whose grid starts at margines.</summary>
+    Function Srodek(wiersz As Integer, kolumna As Integer, margines As Integer) As Point
+        Return New Point(margines + 46 * kolumna + 20, margines + 46 * wiersz + 20)
+    End Function
+
+    ''' <summary>
+    ''' A fleet placed down the board (orientation 0) through the pickers and the board's own
+    ''' handlers, on the boards of Form2 and GraSieciowa: picker, row, column.
+    ''' </summary>
+    Friend ReadOnly Flota As (picker As String, w As Integer, k As Integer)() = {
+        ("DoubleBufferPanel5_MouseClick", 0, 0),
+        ("DoubleBufferPanel4_MouseClick", 0, 2), ("DoubleBufferPanel4_MouseClick", 0, 4),
+        ("DoubleBufferPanel2_MouseClick", 0, 6), ("DoubleBufferPanel2_MouseClick", 0, 8), ("DoubleBufferPanel2_MouseClick", 5, 0),
+        ("DoubleBufferPanel3_MouseClick", 4, 2), ("DoubleBufferPanel3_MouseClick", 9, 9), ("DoubleBufferPanel3_MouseClick", 9, 7), ("DoubleBufferPanel3_MouseClick", 9, 5)}
+
+    ''' <summary>The cells of Flota, row and column.</summary>
+    Friend ReadOnly KomorkiFloty As Point() = {
+        New Point(0, 0), New Point(1, 0), New Point(2, 0), New Point(3, 0),
+        New Point(0, 2), New Point(1, 2), New Point(2, 2), New Point(0, 4), New Point(1, 4), New Point(2, 4),
+        New Point(0, 6), New Point(1, 6), New Point(0, 8), New Point(1, 8), New Point(5, 0), New Point(6, 0),
+        New Point(4, 2), New Point(9, 9), New Point(9, 7), New Point(9, 5)}
+
+    Sub UstawFlote(f As Form)
+        For Each s In Flota
+            Wywolaj(f, s.picker, f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Dim p = Srodek(s.w, s.k, 10)
+            Klik(f, "DoubleBufferPanel1_MouseMove", MouseButtons.None, p.X, p.Y)
+            Klik(f, "DoubleBufferPanel1_MouseClick", MouseButtons.Left, p.X, p.Y)
+        Next
+    End Sub
 End Module
