@@ -147,8 +147,8 @@ Public Class GraSieciowa
         gStopListening = True
         'Ale socket ew. nadal czeka
         Try
-            'Kończymy połączenie z socketem ( sloppy I know )
-            Dim ip As IPAddress = IPAddress.Parse("127.0.0.1")
+            'Kończymy połączenie z socketem: budzimy Accept na naszym własnym adresie
+            Dim ip As IPAddress = IPAddress.Parse(mojadresIp)
             Dim ep As IPEndPoint = New IPEndPoint(ip, gport)
             Using s As New Socket _
               (AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
@@ -198,7 +198,7 @@ Public Class GraSieciowa
 
             Timer2.Stop()
 
-            koniecgryPoddalsie = True
+            koniecgryAAA = True
 
             If serwerczynie = False Then
 
@@ -211,6 +211,9 @@ Public Class GraSieciowa
                 Me.BackColor = kolorGracz1
 
             End If
+            Label2.AutoSize = True
+            Label2.Visible = True
+            Label2.BringToFront()
 
 
         ElseIf Answer.Contains("@!!!!#") Then
@@ -1821,7 +1824,7 @@ Public Class GraSieciowa
     End Sub
 
     Private Sub DoubleBufferPanel6_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel6.MouseClick
-        If graZaczeta = True Then
+        If graZaczeta = True And koniecgryAAA = False Then
             If e.Button = MouseButtons.Left Then
 
                 Dim gg As Byte() = ConnectSendReceive(System.Text.Encoding.UTF8.GetBytes("%1"), adresIpKlienta, gport)
@@ -2103,6 +2106,13 @@ Public Class GraSieciowa
         menuForm.Show()
 
     End Sub
+    'Poddanie się: przeciwnik wygrywa, a gra kończy się po obu stronach
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        wyslijwiadomosc("@$%#$%9899#")
+        Timer2.Stop()
+        koniecgryAAA = True
+        Timer7.Start()
+    End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If serwerczynie = True Then
             gracz1Gotowy = True
@@ -2295,7 +2305,9 @@ Public Class GraSieciowa
     End Sub
 
     Private Sub DoubleBufferPanel7_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel7.MouseClick
-        generujstatkiGracza1()
+        If kolekcjaStatkow.Count > 0 Then
+            generujstatkiGracza1()
+        End If
     End Sub
     Dim listaPCB As List(Of PictureBox) = New List(Of PictureBox)
     Dim licznikgifow As Integer = 0

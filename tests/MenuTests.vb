@@ -25,4 +25,38 @@ Public Class MenuTests
         Next
         menu.Close()
     End Sub
+
+    <Fact>
+    Public Sub NetworkGameNeedsANicknameAddressesAndAPort()
+        NaWatku(Sub()
+                    Dim menu = Statki.My.MyProject.Forms.menuForm
+                    menu.Show()
+                    ' Each refusal is a message box, closed here as the user would.
+                    Dim komunikaty As Integer = 0
+                    Dim zamykacz As New Timer With {.Interval = 100}
+                    AddHandler zamykacz.Tick, Sub()
+                                                  For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                                      If f IsNot menu Then
+                                                          komunikaty += 1
+                                                          f.Close()
+                                                      End If
+                                                  Next
+                                              End Sub
+                    zamykacz.Start()
+                    For Each dane In {({"", "Olek", "127.0.0.1", "127.0.0.2", "47815"}),
+                                      ({"Ala", "Olek", "127.0.0.x", "127.0.0.2", "47815"}),
+                                      ({"Ala", "Olek", "127.0.0.1", "127.0.0.2", "port"})}
+                        menu.TextBox1.Text = dane(0)
+                        menu.TextBox2.Text = dane(1)
+                        menu.TextBox3.Text = dane(2)
+                        menu.TextBox4.Text = dane(3)
+                        menu.TextBox5.Text = dane(4)
+                        menu.Button3.PerformClick()
+                        Assert.True(menu.Visible)
+                    Next
+                    zamykacz.Stop()
+                    Assert.Equal(3, komunikaty)
+                    menu.Close()
+                End Sub)
+    End Sub
 End Class
