@@ -1123,15 +1123,14 @@ Public Class Form1
                 Dim temp As New Bitmap(bitglowna)
                 Dim myGraphic As Graphics = Graphics.FromImage(temp)
                 Dim allowDraw As Boolean = False
+                Dim m As Point = DoubleBufferPanel1.PointToClient(Cursor.Position)
 
                 For col As Integer = 0 To 9
                     For row As Integer = 0 To 9
-                        ' The wheel event arrives in form coordinates. Subtracting 13 turns them
-                        ' into DoubleBufferPanel1 coordinates, which holds only while that panel
-                        ' sits at its designer location (13, 13); Timer1 snaps it back there after
-                        ' the intro.
-                        If rects(row, col).Location.X - 2 <= e.X - 13 And rects(row, col).Location.X + rects(row, col).Width + 2 >= e.X - 13 Then
-                            If rects(row, col).Location.Y - 2 <= e.Y - 13 And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y - 13 Then
+                        ' The wheel event's coordinates depend on where it arrives, so the cell is
+                        ' taken from the mouse position in DoubleBufferPanel1's own coordinates.
+                        If rects(row, col).Location.X - 2 <= m.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= m.X Then
+                            If rects(row, col).Location.Y - 2 <= m.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= m.Y Then
                                 If isSnakePart(row, col) = False Then
                                     Dim bmp As New Bitmap(test)
                                     Dim czymozna As Boolean = sprawdezczymozna(row, col)
@@ -1189,12 +1188,13 @@ Public Class Form1
                 Dim temp As New Bitmap(bitglowna2)
                 Dim myGraphic As Graphics = Graphics.FromImage(temp)
                 Dim allowDraw As Boolean = False
+                Dim m As Point = DoubleBufferPanel6.PointToClient(Cursor.Position)
 
                 For col As Integer = 0 To 9
                     For row As Integer = 0 To 9
-                        ' Likewise, 666 and 13 are DoubleBufferPanel6's location, (666, 13).
-                        If rects2(row, col).Location.X - 2 <= e.X - 666 And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X - 666 Then
-                            If rects2(row, col).Location.Y - 1 <= e.Y - 13 And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y - 13 Then
+                        ' Likewise, in DoubleBufferPanel6's own coordinates.
+                        If rects2(row, col).Location.X - 2 <= m.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= m.X Then
+                            If rects2(row, col).Location.Y - 2 <= m.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= m.Y Then
                                 If isSnakePart2(row, col) = False Then
                                     Dim bmp As New Bitmap(test2)
                                     Dim czymozna As Boolean = sprawdezczymozna2(row, col)
@@ -1319,7 +1319,7 @@ Public Class Form1
             For col As Integer = 0 To 9
                 For row As Integer = 0 To 9
                     If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
-                        If rects2(row, col).Location.Y - 1 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
+                        If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
                             If isSnakePart2(row, col) = False Then
                                 Dim bmp As New Bitmap(test2)
                                 Dim czymozna As Boolean = sprawdezczymozna2(row, col)

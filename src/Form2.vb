@@ -1021,13 +1021,13 @@ Public Class Form2
             Dim tmp As Bitmap = New Bitmap(bitglowna)
             Dim g As Graphics = Graphics.FromImage(tmp)
             Dim czymamy As Boolean = False
+            Dim m As Point = DoubleBufferPanel1.PointToClient(Cursor.Position)
             For y As Integer = 0 To 9
                 For x As Integer = 0 To 9
-                    ' The wheel event is handled on the form, so e is in form coordinates. The
-                    ' 13-px shift maps it onto the board panel, which the designer places at (14,
-                    ' 11). The ±2 slack absorbs the difference.
-                    If rects(x, y).Location.X - 2 <= e.X - 13 And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X - 13 Then
-                        If rects(x, y).Location.Y - 2 <= e.Y - 13 And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y - 13 Then
+                    ' The wheel event's coordinates depend on where it arrives, so the cell is
+                    ' taken from the mouse position in the board panel's own coordinates.
+                    If rects(x, y).Location.X - 2 <= m.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= m.X Then
+                        If rects(x, y).Location.Y - 2 <= m.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= m.Y Then
                             If isSnakePart(x, y) = False Then
                                 Dim tmpt As Bitmap = New Bitmap(test)
                                 Dim czymamycos As Boolean = sprawdezczymozna(x, y)

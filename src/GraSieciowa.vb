@@ -1614,10 +1614,11 @@ Public Class GraSieciowa
                 Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                 Dim czy_potwierdzona_wedycja As Boolean = False
+                Dim m As Point = DoubleBufferPanel1.PointToClient(Cursor.Position)
 
                 For j As Integer = 0 To 9 Step 1
                     For i As Integer = 0 To 9 Step 1
-                        If rects(i, j).Location.X - 2 <= e.X - 13 And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X - 13 And rects(i, j).Location.Y - 2 <= e.Y - 13 And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y - 13 Then
+                        If rects(i, j).Location.X - 2 <= m.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= m.X And rects(i, j).Location.Y - 2 <= m.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= m.Y Then
                             If isSnakePart(i, j) = False Then
                                 Dim kolorSSD As Bitmap = New Bitmap(test)
                                 Dim stage As Boolean = sprawdezczymozna(i, j)
