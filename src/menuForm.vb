@@ -30,6 +30,8 @@ Public Class menuForm
             MessageBox.Show("Niepoprawny port.")
         Else
             Dim gniazdo As New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+            ' A new game may take the port again while the last one's connections still close.
+            gniazdo.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
             Try
                 gniazdo.Bind(New IPEndPoint(mojAdres, port))
             Catch ex As SocketException

@@ -34,14 +34,7 @@ Public Class MenuTests
                     ' Each refusal is a message box, closed here as the user would.
                     Dim komunikaty As Integer = 0
                     Dim zamykacz As New Timer With {.Interval = 100}
-                    AddHandler zamykacz.Tick, Sub()
-                                                  For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                                      If f IsNot menu Then
-                                                          komunikaty += 1
-                                                          f.Close()
-                                                      End If
-                                                  Next
-                                              End Sub
+                    AddHandler zamykacz.Tick, Sub() komunikaty += ZamknijKomunikaty()
                     zamykacz.Start()
                     For Each dane In {({"", "Olek", "127.0.0.1", "127.0.0.2", "47815"}),
                                       ({"Ala", "Olek", "127.0.0.x", "127.0.0.2", "47815"}),

@@ -64,13 +64,6 @@ Public Class NetworkTests
         End Sub
     End Class
 
-    ''' <summary>Closes the message box that told the player the other one left.</summary>
-    Private Shared Sub ZamknijKomunikat()
-        For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf f IsNot Statki.menuForm AndAlso TypeOf f IsNot Statki.GraSieciowa Then f.Close()
-        Next
-    End Sub
-
     Private Shared Function Para() As (a As Gracz, b As Gracz)
         Dim a As New Gracz(), b As New Gracz()
         a.Otworz("Ala", "Olek", "127.0.0.1", "127.0.0.2", True)
@@ -80,69 +73,71 @@ Public Class NetworkTests
 
     <Fact>
     Public Sub TwoPlayersChatPlayToAWinAndLeave()
-        Dim gracze = Para()
-        Dim a = gracze.a, b = gracze.b
-        ' Chat.
-        b.Rob(Sub()
-                  b.Gra.TextBox3.Text = "cześć"
-                  b.Gra.Button2.PerformClick()
-              End Sub)
-        Assert.True(Czekaj(Function() a.Rob(Function() a.Gra.TextBox2.Text.Contains("Olek: cześć")), 10, False))
-
-        ' Both place their fleets and are ready.
-        For Each g In {a, b}
-            g.Rob(Sub()
-                      UstawFlote(g.Gra)
-                      g.Gra.Button3.PerformClick()
+        NaWatku(Sub()
+            Dim gracze = Para()
+            Dim a = gracze.a, b = gracze.b
+            ' Chat.
+            b.Rob(Sub()
+                      b.Gra.TextBox3.Text = "cześć"
+                      b.Gra.Button2.PerformClick()
                   End Sub)
-        Next
-        Assert.True(Czekaj(Function() a.Pole("graZaczeta") And b.Pole("graZaczeta"), 10, False))
-        Dim strzelec = If(a.Pole("ktozaczyna"), a, b), cel = If(strzelec Is a, b, a)
-        Assert.True(Czekaj(Function() strzelec.Rob(Function() strzelec.Gra.DoubleBufferPanel6.Enabled), 30, False))
+            Assert.True(Czekaj(Function() a.Rob(Function() a.Gra.TextBox2.Text.Contains("Olek: cześć")), 10, False))
 
-        ' Every shot at the fleet hits; the first ship sunk is reported; the last one ends the
-        ' game for both.
-        For Each c In KomorkiFloty
-            Dim trafien As Integer = strzelec.Pole("trafione2").Count
-            strzelec.Strzel(c.X, c.Y)
-            Assert.True(Czekaj(Function() strzelec.Pole("trafione2").Count = trafien + 1, 10, False))
-            If c = New Point(3, 0) Then Assert.Equal(9, strzelec.Pole("kolekcjaStatkow2").Count)
-        Next
-        Assert.True(Czekaj(Function() strzelec.Pole("koniecgryAAA") And cel.Pole("koniecgryAAA"), 10, False))
-        ' No shot after the end.
-        strzelec.Strzel(5, 5)
-        Thread.Sleep(1500)
-        Assert.Equal(0, CInt(strzelec.Pole("listapudlo2").Count))
-        Dim rects As Rectangle(,) = cel.Pole("rects")
-        Assert.DoesNotContain(rects(5, 5), cel.Pole("listapudlo"))
+            ' Both place their fleets and are ready.
+            For Each g In {a, b}
+                g.Rob(Sub()
+                          UstawFlote(g.Gra)
+                          g.Gra.Button3.PerformClick()
+                      End Sub)
+            Next
+            Assert.True(Czekaj(Function() a.Pole("graZaczeta") And b.Pole("graZaczeta"), 10, False))
+            Dim strzelec = If(a.Pole("ktozaczyna"), a, b), cel = If(strzelec Is a, b, a)
+            Assert.True(Czekaj(Function() strzelec.Rob(Function() strzelec.Gra.DoubleBufferPanel6.Enabled), 30, False))
 
-        ' Closing one window tells the other, and each gets its menu back.
-        a.Rob(Sub() a.Gra.Close())
-        Assert.True(a.Rob(Function() a.Menu.Visible))
-        Assert.True(Czekaj(Function() Not b.Rob(Function() b.Gra.Button2.Enabled), 10, False))
-        b.Rob(Sub()
-                  ZamknijKomunikat()
-                  b.Gra.Close()
-              End Sub)
-        Assert.True(b.Rob(Function() b.Menu.Visible))
+            ' Every shot at the fleet hits; the first ship sunk is reported; the last one ends the
+            ' game for both.
+            For Each c In KomorkiFloty
+                Dim trafien As Integer = strzelec.Pole("trafione2").Count
+                strzelec.Strzel(c.X, c.Y)
+                Assert.True(Czekaj(Function() strzelec.Pole("trafione2").Count = trafien + 1, 10, False))
+                If c = New Point(3, 0) Then Assert.Equal(9, strzelec.Pole("kolekcjaStatkow2").Count)
+            Next
+            Assert.True(Czekaj(Function() strzelec.Pole("koniecgryAAA") And cel.Pole("koniecgryAAA"), 10, False))
+            ' No shot after the end.
+            strzelec.Strzel(5, 5)
+            Thread.Sleep(1500)
+            Assert.Equal(0, CInt(strzelec.Pole("listapudlo2").Count))
+            Dim rects As Rectangle(,) = cel.Pole("rects")
+            Assert.DoesNotContain(rects(5, 5), cel.Pole("listapudlo"))
 
-        ' Surrender, in a new game from the same menus: it ends the game for both.
-        a.Otworz("Ala", "Olek", "127.0.0.1", "127.0.0.2", True)
-        b.Otworz("Olek", "Ala", "127.0.0.2", "127.0.0.1", False)
-        b.Rob(Sub() b.Gra.Button1.PerformClick())
-        Assert.True(Czekaj(Function() a.Pole("koniecgryAAA"), 10, False))
-        Assert.True(b.Pole("koniecgryAAA"))
-        Assert.True(a.Rob(Function() a.Gra.Label2.Visible And a.Gra.Label2.Text = "Gracz Olek poddał grę. Zwyciężyłeś!"))
-        ' The player on 127.0.0.2 leaves first this time: its listener ends as it should.
-        b.Rob(Sub() b.Gra.Close())
-        Assert.True(Czekaj(Function() Not b.Pole("gListening"), 10, False))
-        Assert.True(Czekaj(Function() Not a.Rob(Function() a.Gra.Button2.Enabled), 10, False))
-        a.Rob(Sub()
-                  ZamknijKomunikat()
-                  a.Gra.Close()
-              End Sub)
-        Assert.True(a.Rob(Function() a.Menu.Visible) And b.Rob(Function() b.Menu.Visible))
-        a.Zakoncz()
-        b.Zakoncz()
+            ' Closing one window tells the other, and each gets its menu back.
+            a.Rob(Sub() a.Gra.Close())
+            Assert.True(a.Rob(Function() a.Menu.Visible))
+            Assert.True(Czekaj(Function() Not b.Rob(Function() b.Gra.Button2.Enabled), 10, False))
+            b.Rob(Sub()
+                      ZamknijKomunikaty()
+                      b.Gra.Close()
+                  End Sub)
+            Assert.True(b.Rob(Function() b.Menu.Visible))
+
+            ' Surrender, in a new game from the same menus: it ends the game for both.
+            a.Otworz("Ala", "Olek", "127.0.0.1", "127.0.0.2", True)
+            b.Otworz("Olek", "Ala", "127.0.0.2", "127.0.0.1", False)
+            b.Rob(Sub() b.Gra.Button1.PerformClick())
+            Assert.True(Czekaj(Function() a.Pole("koniecgryAAA"), 10, False))
+            Assert.True(b.Pole("koniecgryAAA"))
+            Assert.True(a.Rob(Function() a.Gra.Label2.Visible And a.Gra.Label2.Text = "Gracz Olek poddał grę. Zwyciężyłeś!"))
+            ' The player on 127.0.0.2 leaves first this time: its listener ends as it should.
+            b.Rob(Sub() b.Gra.Close())
+            Assert.True(Czekaj(Function() Not b.Pole("gListening"), 10, False))
+            Assert.True(Czekaj(Function() Not a.Rob(Function() a.Gra.Button2.Enabled), 10, False))
+            a.Rob(Sub()
+                      ZamknijKomunikaty()
+                      a.Gra.Close()
+                  End Sub)
+            Assert.True(a.Rob(Function() a.Menu.Visible) And b.Rob(Function() b.Menu.Visible))
+            a.Zakoncz()
+            b.Zakoncz()
+        End Sub)
     End Sub
 End Class

@@ -58,6 +58,18 @@ Friend Module Pomocnik
         If blad IsNot Nothing Then Throw New Exception(blad.Message, blad)
     End Sub
 
+    ''' <summary>
+    ''' Closes the open message boxes (forms that are not the program's own), as the user would,
+    ''' and tells how many there were.
+    ''' </summary>
+    Function ZamknijKomunikaty() As Integer
+        Dim komunikaty = Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Assembly IsNot GetType(Statki.menuForm).Assembly).ToList()
+        For Each f In komunikaty
+            f.Close()
+        Next
+        Return komunikaty.Count
+    End Function
+
     ''' <summary>The centre of cell (wiersz, kolumna) on a board whose grid starts at margines.</summary>
     Function Srodek(wiersz As Integer, kolumna As Integer, margines As Integer) As Point
         Return New Point(margines + 46 * kolumna + 20, margines + 46 * wiersz + 20)
