@@ -1595,10 +1595,10 @@ Public Class Form2
                             End If
                         End If
                         ' If the aimed cell has already been fired at, or lies in a sunk ship's
-                        ' ring, that end of the line is closed. The list is reversed so the oldest hit becomes the newest, and
-                        ' the step is recomputed from it in the opposite direction. Example: hits
-                        ' (4,2),(5,2) with a miss at (6,2) become [(5,2),(4,2)] and the shot goes
-                        ' to (3,2).
+                        ' ring, that end of the line is closed. The list is reversed so the oldest
+                        ' hit becomes the newest, and the step is recomputed from it in the
+                        ' opposite direction. Example: hits (4,2),(5,2) with a miss at (6,2)
+                        ' become [(5,2),(4,2)] and the shot goes to (3,2).
                         If trafione.Contains(rects(tmpx, tmpy)) = True Or listapudlo.Contains(rects(tmpx, tmpy)) = True Or listaZatopionych.Contains(New Point(tmpx, tmpy)) Then
                             'jesli mamy pudlo albo trafienie to zwróc na to ze to jest warunek ze mamy statek cały zatopiony a przy nim pudla nie trafionego 
                             'musimy odwrócić kolejność w naszej liście trafionych 
