@@ -1,143 +1,194 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Threading
 
 ''' <summary>
-''' The network game between two players over loopback, each opened from its own menu. Each
-''' player runs on a thread of its own with a message loop, as two programs would: both sides'
-''' listener threads Invoke their own form.
+''' The network game over loopback: the real GraSieciowa, opened from the menu by the joining
+''' player Olek on 127.0.0.2, against the host Ala on 127.0.0.1, played from the test with plain
+''' sockets (two games in one process would need two UI threads, which Mono's forms do not bear).
 ''' </summary>
 <Collection("UI")>
 Public Class NetworkTests
 
     Private Const Port As Integer = 47813
 
-    Private Class Gracz
-        Public Menu As Statki.menuForm
-        Public Gra As Statki.GraSieciowa
+    ''' <summary>
+    ''' The host's side of the protocol: it echoes every message, as GraSieciowa's listener does,
+    ''' and keeps what it was sent.
+    ''' </summary>
+    Private Class Host
+        Private ReadOnly nasluch As New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        Private ReadOnly odebrane As New List(Of String)
 
         Sub New()
-            Dim gotowe As New ManualResetEvent(False)
+            nasluch.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+            nasluch.Bind(New IPEndPoint(IPAddress.Parse("127.0.0.1"), Port))
+            nasluch.Listen(100)
             Dim watek As New Thread(Sub()
-                                        Menu = Statki.My.MyProject.Forms.menuForm
-                                        Menu.Show()
-                                        gotowe.Set()
-                                        Application.Run()
+                                        While True
+                                            Dim s As Socket
+                                            Try
+                                                s = nasluch.Accept()
+                                            Catch ex As Exception
+                                                Exit While ' The listener is closed.
+                                            End Try
+                                            Try
+                                                s.ReceiveTimeout = 2000
+                                                Dim bufor(1023) As Byte
+                                                Dim n = s.Receive(bufor)
+                                                If n > 0 Then
+                                                    SyncLock odebrane
+                                                        odebrane.Add(Text.Encoding.Default.GetString(bufor, 0, n))
+                                                    End SyncLock
+                                                    s.Send(bufor, n, SocketFlags.None)
+                                                End If
+                                            Catch ex As SocketException
+                                                ' The sender did not wait for the echo.
+                                            End Try
+                                            s.Close()
+                                        End While
                                     End Sub)
             watek.IsBackground = True
-            watek.SetApartmentState(ApartmentState.STA)
             watek.Start()
-            gotowe.WaitOne()
         End Sub
 
-        Function Rob(Of T)(f As Func(Of T)) As T
-            Return Menu.Invoke(f)
+        ''' <summary>How many of the messages received so far start with poczatek.</summary>
+        Function Ile(poczatek As String) As Integer
+            SyncLock odebrane
+                Return odebrane.Where(Function(m) m.StartsWith(poczatek)).Count()
+            End SyncLock
         End Function
 
-        Sub Rob(a As Action)
-            Menu.Invoke(a)
-        End Sub
-
-        Function Pole(nazwa As String) As Object
-            Return Rob(Function() Pomocnik.Pole(Gra, nazwa))
+        Function Ostatnia() As String
+            SyncLock odebrane
+                Return odebrane.LastOrDefault()
+            End SyncLock
         End Function
 
-        Sub Otworz(ksywka As String, przeciwnik As String, adres As String, adresPrzeciwnika As String, zakladam As Boolean)
-            Rob(Sub()
-                    Menu.TextBox1.Text = ksywka
-                    Menu.TextBox2.Text = przeciwnik
-                    Menu.TextBox3.Text = adres
-                    Menu.TextBox4.Text = adresPrzeciwnika
-                    Menu.TextBox5.Text = Port.ToString()
-                    Menu.CheckBox1.Checked = zakladam
-                    Menu.Button3.PerformClick()
-                    Gra = Statki.My.MyProject.Forms.GraSieciowa
-                End Sub)
-            Assert.True(Rob(Function() Gra.Visible And Not Menu.Visible))
+        ''' <summary>
+        ''' Sends a message to Olek, running his form while it goes; the caller then waits for
+        ''' what it does there.
+        ''' </summary>
+        Sub Wyslij(wiadomosc As String)
+            Dim wyslanie = Tasks.Task.Run(Sub()
+                                              Using s As New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+                                                  s.Connect(IPAddress.Parse("127.0.0.2"), Port)
+                                                  s.Send(Text.Encoding.Default.GetBytes(wiadomosc))
+                                                  s.ReceiveTimeout = 2000
+                                                  Try
+                                                      s.Receive(New Byte(1023) {})
+                                                  Catch ex As SocketException
+                                                  End Try
+                                              End Using
+                                          End Sub)
+            Assert.True(Czekaj(Function() wyslanie.IsCompleted, 10), wiadomosc)
+            wyslanie.Wait()
         End Sub
 
-        Sub Strzel(w As Integer, k As Integer)
-            Dim p = Srodek(w, k, 12)
-            Rob(Sub() Klik(Gra, "DoubleBufferPanel6_MouseClick", MouseButtons.Left, p.X, p.Y))
-        End Sub
-
-        Sub Zakoncz()
-            Rob(Sub() Application.ExitThread())
+        Sub Zamknij()
+            nasluch.Close()
         End Sub
     End Class
 
-    Private Shared Function Para() As (a As Gracz, b As Gracz)
-        Dim a As New Gracz(), b As New Gracz()
-        a.Otworz("Ala", "Olek", "127.0.0.1", "127.0.0.2", True)
-        b.Otworz("Olek", "Ala", "127.0.0.2", "127.0.0.1", False)
-        Return (a, b)
+    ''' <summary>Olek opens the game from the menu, places his fleet and both are ready.</summary>
+    Private Shared Function Gra(menu As Statki.menuForm, ala As Host) As Statki.GraSieciowa
+        menu.TextBox1.Text = "Olek"
+        menu.TextBox2.Text = "Ala"
+        menu.TextBox3.Text = "127.0.0.2"
+        menu.TextBox4.Text = "127.0.0.1"
+        menu.TextBox5.Text = Port.ToString()
+        menu.CheckBox1.Checked = False
+        Dim pukania = ala.Ile("9991#")
+        menu.Button3.PerformClick()
+        Dim f As Statki.GraSieciowa = Statki.My.MyProject.Forms.GraSieciowa
+        Assert.True(f.Visible And Not menu.Visible)
+        Assert.Equal(pukania + 1, ala.Ile("9991#"))
+        ' A click on the own fleet strip before any ship is placed loses nothing.
+        Klik(f, "DoubleBufferPanel7_MouseClick", MouseButtons.Left, 5, 5)
+        Assert.False(Pole(f, "koniecgryAAA"))
+        UstawFlote(f)
+        Dim gotowi = ala.Ile("7556#")
+        f.Button3.PerformClick()
+        Assert.True(Czekaj(Function() ala.Ile("7556#") > gotowi, 10))
+        ala.Wyslij("7555#")
+        Assert.True(Czekaj(Function() Pole(f, "graZaczeta"), 10))
+        Assert.True(Czekaj(Function() Not f.Timer1.Enabled, 30))
+        Return f
     End Function
 
     <Fact>
-    Public Sub TwoPlayersChatPlayToAWinAndLeave()
+    Public Sub TwoPlayersChatPlayToTheEndSurrenderAndLeave()
         NaWatku(Sub()
-            Dim gracze = Para()
-            Dim a = gracze.a, b = gracze.b
-            ' Chat.
-            b.Rob(Sub()
-                      b.Gra.TextBox3.Text = "cześć"
-                      b.Gra.Button2.PerformClick()
-                  End Sub)
-            Assert.True(Czekaj(Function() a.Rob(Function() a.Gra.TextBox2.Text.Contains("Olek: cześć")), 10, False))
+                    Dim ala As New Host()
+                    Dim menu = Statki.My.MyProject.Forms.menuForm
+                    menu.Show()
+                    ' Message boxes are closed as the player would, and counted.
+                    Dim komunikaty As Integer = 0
+                    Dim zamykacz As New Windows.Forms.Timer With {.Interval = 100}
+                    AddHandler zamykacz.Tick, Sub() komunikaty += ZamknijKomunikaty()
+                    zamykacz.Start()
 
-            ' Both place their fleets and are ready.
-            For Each g In {a, b}
-                g.Rob(Sub()
-                          UstawFlote(g.Gra)
-                          g.Gra.Button3.PerformClick()
-                      End Sub)
-            Next
-            Assert.True(Czekaj(Function() a.Pole("graZaczeta") And b.Pole("graZaczeta"), 10, False))
-            Dim strzelec = If(a.Pole("ktozaczyna"), a, b), cel = If(strzelec Is a, b, a)
-            Assert.True(Czekaj(Function() strzelec.Rob(Function() strzelec.Gra.DoubleBufferPanel6.Enabled), 30, False))
+                    ' Game 1: chat both ways, then Olek sinks Ala's fleet, ship by ship.
+                    Dim f = Gra(menu, ala)
+                    ala.Wyslij("Ala: cześć")
+                    Assert.True(Czekaj(Function() f.TextBox2.Text.Contains("Ala: cześć"), 10))
+                    f.TextBox3.Text = "hej"
+                    f.Button2.PerformClick()
+                    Assert.True(Czekaj(Function() ala.Ile("Olek: hej") = 1, 10))
+                    If Not Pole(f, "ktozaczyna") Then
+                        ala.Wyslij("7552#9|8")
+                        Assert.True(Czekaj(Function() ala.Ile("7550#") = 1, 10))
+                    End If
+                    Dim typy() As Integer = {0, 1, 1, 3, 3, 3, 2, 2, 2, 2}
+                    For i As Integer = 0 To 9
+                        Assert.True(Czekaj(Function() f.DoubleBufferPanel6.Enabled, 10))
+                        Dim p = Srodek(0, i, 12)
+                        Klik(f, "DoubleBufferPanel6_MouseClick", MouseButtons.Left, p.X, p.Y)
+                        Assert.True(Czekaj(Function() ala.Ile("7552#0|" & i) = 1, 10))
+                        ala.Wyslij("7551#True|0|" & typy(i) & "|" & (p.X - 20) & "|" & (p.Y - 20))
+                        Assert.True(Czekaj(Function() f.kolekcjaStatkow2.Count = 9 - i, 10))
+                        Assert.Equal(i = 9, CBool(Pole(f, "koniecgryAAA")))
+                    Next
+                    ' No shot after the end, though the board takes the click.
+                    Assert.True(Czekaj(Function() f.DoubleBufferPanel6.Enabled, 10))
+                    Dim strzal = Srodek(5, 5, 12)
+                    Klik(f, "DoubleBufferPanel6_MouseClick", MouseButtons.Left, strzal.X, strzal.Y)
+                    Czekaj(Function() False, 1)
+                    Assert.Equal(10, ala.Ile("7552#"))
+                    ' Closing the window tells Ala, ends Olek's listener on 127.0.0.2 and brings
+                    ' the menu back.
+                    f.Close()
+                    Assert.True(Czekaj(Function() ala.Ile("@!!!!#") = 1, 10))
+                    Assert.True(Czekaj(Function() Not Pole(f, "gListening"), 10))
+                    Assert.True(menu.Visible)
 
-            ' Every shot at the fleet hits; the first ship sunk is reported; the last one ends the
-            ' game for both.
-            For Each c In KomorkiFloty
-                Dim trafien As Integer = strzelec.Pole("trafione2").Count
-                strzelec.Strzel(c.X, c.Y)
-                Assert.True(Czekaj(Function() strzelec.Pole("trafione2").Count = trafien + 1, 10, False))
-                If c = New Point(3, 0) Then Assert.Equal(9, strzelec.Pole("kolekcjaStatkow2").Count)
-            Next
-            Assert.True(Czekaj(Function() strzelec.Pole("koniecgryAAA") And cel.Pole("koniecgryAAA"), 10, False))
-            ' No shot after the end.
-            strzelec.Strzel(5, 5)
-            Thread.Sleep(1500)
-            Assert.Equal(0, CInt(strzelec.Pole("listapudlo2").Count))
-            Dim rects As Rectangle(,) = cel.Pole("rects")
-            Assert.DoesNotContain(rects(5, 5), cel.Pole("listapudlo"))
+                    ' Game 2: Ala sinks Olek's whole fleet; the last ship ends his game.
+                    f = Gra(menu, ala)
+                    For Each c In KomorkiFloty
+                        Assert.False(Pole(f, "koniecgryAAA"))
+                        Dim odpowiedzi = ala.Ile("7551#")
+                        ala.Wyslij("7552#" & c.X & "|" & c.Y)
+                        Assert.True(Czekaj(Function() ala.Ile("7551#") > odpowiedzi, 10))
+                    Next
+                    Assert.StartsWith("7551#True", ala.Ostatnia())
+                    Assert.True(Pole(f, "koniecgryAAA"))
+                    f.Close()
 
-            ' Closing one window tells the other, and each gets its menu back.
-            a.Rob(Sub() a.Gra.Close())
-            Assert.True(a.Rob(Function() a.Menu.Visible))
-            Assert.True(Czekaj(Function() Not b.Rob(Function() b.Gra.Button2.Enabled), 10, False))
-            b.Rob(Sub()
-                      ZamknijKomunikaty()
-                      b.Gra.Close()
-                  End Sub)
-            Assert.True(b.Rob(Function() b.Menu.Visible))
-
-            ' Surrender, in a new game from the same menus: it ends the game for both.
-            a.Otworz("Ala", "Olek", "127.0.0.1", "127.0.0.2", True)
-            b.Otworz("Olek", "Ala", "127.0.0.2", "127.0.0.1", False)
-            b.Rob(Sub() b.Gra.Button1.PerformClick())
-            Assert.True(Czekaj(Function() a.Pole("koniecgryAAA"), 10, False))
-            Assert.True(b.Pole("koniecgryAAA"))
-            Assert.True(a.Rob(Function() a.Gra.Label2.Visible And a.Gra.Label2.Text = "Gracz Olek poddał grę. Zwyciężyłeś!"))
-            ' The player on 127.0.0.2 leaves first this time: its listener ends as it should.
-            b.Rob(Sub() b.Gra.Close())
-            Assert.True(Czekaj(Function() Not b.Pole("gListening"), 10, False))
-            Assert.True(Czekaj(Function() Not a.Rob(Function() a.Gra.Button2.Enabled), 10, False))
-            a.Rob(Sub()
-                      ZamknijKomunikaty()
-                      a.Gra.Close()
-                  End Sub)
-            Assert.True(a.Rob(Function() a.Menu.Visible) And b.Rob(Function() b.Menu.Visible))
-            a.Zakoncz()
-            b.Zakoncz()
-        End Sub)
+                    ' Game 3: Ala surrenders, and Olek wins and sees it; Olek's surrender reaches
+                    ' Ala; Ala leaves, and Olek is told.
+                    f = Gra(menu, ala)
+                    ala.Wyslij("@$%#$%9899#")
+                    Assert.True(Czekaj(Function() Pole(f, "koniecgryAAA"), 10))
+                    Assert.True(f.Label2.Visible)
+                    Assert.Equal("Gracz Ala poddał grę. Zwyciężyłeś!", f.Label2.Text)
+                    f.Button1.PerformClick()
+                    Assert.True(Czekaj(Function() ala.Ile("@$%#$%9899#") = 1, 10))
+                    ala.Wyslij("@!!!!#")
+                    Assert.True(Czekaj(Function() komunikaty = 1 And Not f.Button2.Enabled, 10))
+                    zamykacz.Stop()
+                    f.Close()
+                    Assert.True(menu.Visible)
+                    ala.Zamknij()
+                End Sub)
     End Sub
 End Class

@@ -14,10 +14,6 @@ Friend Module Pomocnik
         Return f.GetValue(obj)
     End Function
 
-    Sub UstawPole(obj As Object, nazwa As String, wartosc As Object)
-        obj.GetType().GetField(nazwa, Flagi).SetValue(obj, wartosc)
-    End Sub
-
     Function Wywolaj(obj As Object, nazwa As String, ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(nazwa, Flagi).Invoke(obj, args)
     End Function
@@ -26,14 +22,11 @@ Friend Module Pomocnik
         Wywolaj(obj, handler, obj, New MouseEventArgs(przycisk, 1, x, y, delta))
     End Sub
 
-    ''' <summary>
-    ''' Runs the message loop (where this thread has forms) until the condition holds or the time
-    ''' is up.
-    ''' </summary>
-    Function Czekaj(warunek As Func(Of Boolean), sekundy As Integer, Optional petla As Boolean = True) As Boolean
+    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
+    Function Czekaj(warunek As Func(Of Boolean), sekundy As Integer) As Boolean
         Dim koniec = DateTime.Now.AddSeconds(sekundy)
         While Not warunek() AndAlso DateTime.Now < koniec
-            If petla Then Application.DoEvents()
+            Application.DoEvents()
             Threading.Thread.Sleep(5)
         End While
         Return warunek()
