@@ -39,12 +39,7 @@ Public Class MenuTests
                     For Each dane In {({"", "Olek", "127.0.0.1", "127.0.0.2", "47815"}),
                                       ({"Ala", "Olek", "127.0.0.x", "127.0.0.2", "47815"}),
                                       ({"Ala", "Olek", "127.0.0.1", "127.0.0.2", "port"})}
-                        menu.TextBox1.Text = dane(0)
-                        menu.TextBox2.Text = dane(1)
-                        menu.TextBox3.Text = dane(2)
-                        menu.TextBox4.Text = dane(3)
-                        menu.TextBox5.Text = dane(4)
-                        menu.Button3.PerformClick()
+                        GraSieciowaZMenu(menu, dane(0), dane(1), dane(2), dane(3), dane(4), False)
                         Assert.True(menu.Visible)
                     Next
                     zamykacz.Stop()

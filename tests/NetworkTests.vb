@@ -92,14 +92,8 @@ Public Class NetworkTests
 
     ''' <summary>Olek opens the game from the menu, places his fleet and both are ready.</summary>
     Private Shared Function Gra(menu As Statki.menuForm, ala As Host) As Statki.GraSieciowa
-        menu.TextBox1.Text = "Olek"
-        menu.TextBox2.Text = "Ala"
-        menu.TextBox3.Text = "127.0.0.2"
-        menu.TextBox4.Text = "127.0.0.1"
-        menu.TextBox5.Text = Port.ToString()
-        menu.CheckBox1.Checked = False
         Dim pukania = ala.Ile("9991#")
-        menu.Button3.PerformClick()
+        GraSieciowaZMenu(menu, "Olek", "Ala", "127.0.0.2", "127.0.0.1", Port.ToString(), False)
         Dim f As Statki.GraSieciowa = Statki.My.MyProject.Forms.GraSieciowa
         Assert.True(f.Visible And Not menu.Visible)
         Assert.Equal(pukania + 1, ala.Ile("9991#"))

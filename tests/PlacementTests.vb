@@ -16,11 +16,11 @@ Public Class PlacementTests
     ''' board's right or bottom edge: turning it there over the edge must refuse the click, and
     ''' turning it back must allow it.
     ''' </summary>
-    Private Shared Sub ObrotPrzyKrawedzi(f As Form, plansza As String, margines As Integer, flota As String, picker As String)
+    Private Shared Sub ObrotPrzyKrawedzi(f As Form, plansza As String, margines As Integer, flota As String)
         Dim panel As Control = Pole(f, plansza)
         Dim statki As Func(Of Integer) = Function() Pole(f, flota).Count
         Dim przesun = plansza & "_MouseMove", kliknij = plansza & "_MouseClick"
-        Wywolaj(f, picker, f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Wywolaj(f, "DoubleBufferPanel5_MouseClick", f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         ' Cell (0, 7): down is allowed, right runs off the board.
         Dim p As New Point(margines + 46 * 7 + 2, margines + 20)
         Klik(f, przesun, MouseButtons.None, p.X, p.Y)
@@ -43,7 +43,7 @@ Public Class PlacementTests
         NaWatku(Sub()
                     Dim f As Statki.Form1 = Statki.My.MyProject.Forms.Form1
                     f.Show()
-                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow", "DoubleBufferPanel5_MouseClick")
+                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow")
                     f.Close()
                 End Sub)
     End Sub
@@ -63,7 +63,7 @@ Public Class PlacementTests
                     Klik(f, "DoubleBufferPanel6_MouseMove", MouseButtons.None, p.X, p.Y)
                     Klik(f, "DoubleBufferPanel6_MouseClick", MouseButtons.Left, p.X, p.Y)
                     Assert.Equal(0, Pole(f, "kolekcjaStatkow2").Count)
-                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel6", 12, "kolekcjaStatkow2", "DoubleBufferPanel5_MouseClick")
+                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel6", 12, "kolekcjaStatkow2")
                     f.Close()
                 End Sub)
     End Sub
@@ -73,7 +73,7 @@ Public Class PlacementTests
         NaWatku(Sub()
                     Dim f As Statki.Form2 = Statki.My.MyProject.Forms.Form2
                     f.Show()
-                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow", "DoubleBufferPanel5_MouseClick")
+                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow")
                     f.Close()
                 End Sub)
     End Sub
@@ -83,15 +83,9 @@ Public Class PlacementTests
         NaWatku(Sub()
                     Dim menu = Statki.My.MyProject.Forms.menuForm
                     menu.Show()
-                    menu.TextBox1.Text = "Ala"
-                    menu.TextBox2.Text = "Olek"
-                    menu.TextBox3.Text = "127.0.0.1"
-                    menu.TextBox4.Text = "127.0.0.2"
-                    menu.TextBox5.Text = "47814"
-                    menu.CheckBox1.Checked = True
-                    menu.Button3.PerformClick()
+                    GraSieciowaZMenu(menu, "Ala", "Olek", "127.0.0.1", "127.0.0.2", "47814", True)
                     Dim f As Statki.GraSieciowa = Statki.My.MyProject.Forms.GraSieciowa
-                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow", "DoubleBufferPanel5_MouseClick")
+                    ObrotPrzyKrawedzi(f, "DoubleBufferPanel1", 10, "kolekcjaStatkow")
                     f.Close()
                 End Sub)
     End Sub

@@ -63,6 +63,17 @@ Friend Module Pomocnik
         Return komunikaty.Count
     End Function
 
+    ''' <summary>Fills the menu's network game fields and presses "Gra sieciowa".</summary>
+    Sub GraSieciowaZMenu(menu As Statki.menuForm, ksywka As String, przeciwnik As String, adres As String, adresPrzeciwnika As String, port As String, zakladam As Boolean)
+        menu.TextBox1.Text = ksywka
+        menu.TextBox2.Text = przeciwnik
+        menu.TextBox3.Text = adres
+        menu.TextBox4.Text = adresPrzeciwnika
+        menu.TextBox5.Text = port
+        menu.CheckBox1.Checked = zakladam
+        menu.Button3.PerformClick()
+    End Sub
+
     ''' <summary>The centre of cell (wiersz, kolumna) on a board whose grid starts at margines.</summary>
     Function Srodek(wiersz As Integer, kolumna As Integer, margines As Integer) As Point
         Return New Point(margines + 46 * kolumna + 20, margines + 46 * wiersz + 20)
