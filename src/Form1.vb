@@ -233,6 +233,7 @@ Public Class Form1
                                 End If
 
                                 myGraphic.DrawImage(bmp, rects(row, col).Location.X, rects(row, col).Location.Y)
+                                bmp.Dispose()
 
                                 allowDraw = True
                             End If
@@ -249,6 +250,7 @@ Public Class Form1
                 jestemwedycji = False
             End If
 
+            If DoubleBufferPanel1.BackgroundImage IsNot bitglowna Then DoubleBufferPanel1.BackgroundImage.Dispose()
             DoubleBufferPanel1.BackgroundImage = temp
             myGraphic.Dispose()
             Me.Refresh()
@@ -627,6 +629,7 @@ Public Class Form1
 
                 DoubleBufferPanel1.BackgroundImage = temp
                 myGraphic.Dispose()
+                myGraphic2.Dispose()
                 Me.Refresh()
 
                 ' A click that reached no fresh cell changes neither turn nor banners.
@@ -1355,6 +1358,7 @@ Public Class Form1
                                 End If
 
                                 myGraphic.DrawImage(bmp, rects2(row, col).Location.X, rects2(row, col).Location.Y)
+                                bmp.Dispose()
 
                                 allowDraw = True
                             End If
@@ -1371,6 +1375,7 @@ Public Class Form1
                 jestemwedycji2 = False
             End If
 
+            If DoubleBufferPanel6.BackgroundImage IsNot bitglowna2 Then DoubleBufferPanel6.BackgroundImage.Dispose()
             DoubleBufferPanel6.BackgroundImage = temp
             myGraphic.Dispose()
             Me.Refresh()
@@ -2101,11 +2106,13 @@ Public Class Form1
 
                     ' The same full-fleet check for player 2. It also sets graZaczeta, which
                     ' switches both boards' mouse handlers to shooting, so it must only be set
-                    ' once the second player has finished.
+                    ' once the second player has finished. Board 2 then stops taking clicks until
+                    ' the intro, so none counts as a shot before the ready button.
                     If kolekcjaStatkow2.Count = 10 Then
                         Button2.Enabled = True
                         Button2.Visible = True
                         graZaczeta = True
+                        DoubleBufferPanel6.Enabled = False
                         DoubleBufferPanel2.BackColor = Color.Red
                         DoubleBufferPanel3.BackColor = Color.Red
                         DoubleBufferPanel4.BackColor = Color.Red
@@ -2204,6 +2211,7 @@ Public Class Form1
 
                 DoubleBufferPanel6.BackgroundImage = temp
                 myGraphic.Dispose()
+                myGraphic2.Dispose()
                 Me.Refresh()
 
                 If strzeldowodyili = True Then

@@ -212,6 +212,7 @@ Public Class Form2
                                     tmpt.RotateFlip(RotateFlipType.Rotate90FlipX)
                                 End If
                                 g.DrawImage(tmpt, rects(x, y).Location.X, rects(x, y).Location.Y)
+                                tmpt.Dispose()
                                 czymamy = True
                             End If
                         End If
@@ -225,6 +226,7 @@ Public Class Form2
                 Me.Cursor = Cursors.Arrow
                 jestemwedycji = False
             End If
+            If DoubleBufferPanel1.BackgroundImage IsNot bitglowna Then DoubleBufferPanel1.BackgroundImage.Dispose()
             DoubleBufferPanel1.BackgroundImage = tmp
             g.Dispose()
             Me.Refresh()
@@ -435,6 +437,7 @@ Public Class Form2
                     bitglowna = tmp
                     DoubleBufferPanel1.BackgroundImage = bitglowna
                     g.Dispose()
+                    gttt.Dispose()
                     Me.Refresh()
                     My.Computer.Audio.Play(My.Resources.Shot, AudioPlayMode.Background)
                     'JESLI TO OSTATNI STATEK ZROB GUZIKA DO STARTU GRY
@@ -1227,11 +1230,12 @@ Public Class Form2
                                                                 g.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                                 gttt.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                             End If
-                                                        Else
-                                                            listapudlo2.Add(rects2(x, y))
                                                         End If
                                                     Next
                                                 Next
+                                                If czymamytrafienie = False Then
+                                                    listapudlo2.Add(rects2(x, y))
+                                                End If
                                             End If
                                         End If
                                     End If
@@ -1258,6 +1262,7 @@ Public Class Form2
                     Next
                     DoubleBufferPanel6.BackgroundImage = czystabd
                     g.Dispose()
+                    gttt.Dispose()
                     Me.Refresh()
                     '' TU KONCZE RYSOWANIE
                     If czystrzelil = True Then
@@ -1488,6 +1493,7 @@ Public Class Form2
                 End If
             Next
         Next
+        DoubleBufferPanel6.BackgroundImage = sbf
         gs.Dispose()
         Me.Refresh()
         Me.Cursor = Cursors.Arrow

@@ -134,6 +134,7 @@ Public Class GraSieciowa
             test.Send(msgx)
             Dim wysDaneWysyl As New SentOrReceivedData
             wysDaneWysyl.ActualBytes = msgx
+            test.Close()
 
         Catch ex As Exception
             'Not important 
@@ -366,11 +367,12 @@ Public Class GraSieciowa
                         pozycjaY = kolekcjaStatkow.Item(q).rect(0).Location.y
                         zatopiony = True
                     End If
-                Else
-                    listapudlo.Add(rects(x, y))
                 End If
             Next
         Next
+        If trafiony = False Then
+            listapudlo.Add(rects(x, y))
+        End If
         Dim pedzelBialy As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 255, 255))
         Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
         For j As Integer = 0 To 9 Step 1
@@ -590,6 +592,11 @@ Public Class GraSieciowa
 
             Dim odpHost2 As Byte() = ConnectSendReceive(unicode.GetBytes("9991#"), adresIpKlienta, gport)
             While odpHost2 Is Nothing OrElse odpHost2.Length <= 0
+                'Gracz ponawia próbę albo rezygnuje i wraca do menu
+                If MessageBox.Show("Nastąpił problem z połączeniem.....", "", MessageBoxButtons.RetryCancel) = DialogResult.Cancel Then
+                    Close()
+                    Exit Sub
+                End If
                 odpHost2 = ConnectSendReceive(unicode.GetBytes("9991#"), adresIpKlienta, gport)
             End While
 
@@ -691,6 +698,7 @@ Public Class GraSieciowa
                                 End If
 
                                 gX.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                kolorSSD.Dispose()
 
                                 czy_potwierdzona_wedycja = True
                             End If
@@ -707,6 +715,7 @@ Public Class GraSieciowa
                     Cursor = Cursors.Arrow
                     jestemwedycji = False
                 End If
+                If DoubleBufferPanel1.BackgroundImage IsNot bitglowna Then DoubleBufferPanel1.BackgroundImage.Dispose()
                 DoubleBufferPanel1.BackgroundImage = bitxx
                 gX.Dispose()
                 Refresh()

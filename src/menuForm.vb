@@ -46,8 +46,10 @@ Public Class menuForm
             GraSieciowa.gport = port
             GraSieciowa.serwerczynie = CheckBox1.Checked
             GraSieciowa.gListeningSocket = gniazdo
-            GraSieciowa.Show()
+            ' Hidden first: a player who gives up joining closes the game while it loads, and
+            ' its closing shows the menu again.
             Me.Hide()
+            GraSieciowa.Show()
         End If
     End Sub
 End Class

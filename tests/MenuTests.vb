@@ -42,8 +42,13 @@ Public Class MenuTests
                         GraSieciowaZMenu(menu, dane(0), dane(1), dane(2), dane(3), dane(4), False)
                         Assert.True(menu.Visible)
                     Next
+                    ' Joining a game that nobody has set up: the player gives up at the message
+                    ' and is back at the menu.
+                    GraSieciowaZMenu(menu, "Olek", "Ala", "127.0.0.2", "127.0.0.1", "47816", False)
+                    Assert.True(menu.Visible)
+                    Assert.False(Application.OpenForms.OfType(Of Statki.GraSieciowa)().Any(Function(g) g.Visible))
                     zamykacz.Stop()
-                    Assert.Equal(3, komunikaty)
+                    Assert.Equal(4, komunikaty)
                     menu.Close()
                 End Sub)
     End Sub

@@ -68,6 +68,28 @@ Public Class PlacementTests
                 End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Both players place their fleets; player 2's board takes no click, which would be a shot,
+    ''' until the ready button and the intro have started the game.
+    ''' </summary>
+    <Fact>
+    Public Sub Form1BothFleetsThenTheGameStarts()
+        NaWatku(Sub()
+                    Dim f As Statki.Form1 = Statki.My.MyProject.Forms.Form1
+                    f.Show()
+                    UstawFlote(f)
+                    f.Button1.PerformClick()
+                    UstawFlote(f, "DoubleBufferPanel6", 12)
+                    Assert.True(f.Button2.Visible)
+                    Assert.False(f.DoubleBufferPanel6.Enabled)
+                    f.Button2.PerformClick()
+                    f.Button3.PerformClick()
+                    Assert.True(Czekaj(Function() Not f.Timer1.Enabled, 30))
+                    Assert.True(f.DoubleBufferPanel1.Enabled Xor f.DoubleBufferPanel6.Enabled)
+                    f.Close()
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub Form2WheelAtTheEdges()
         NaWatku(Sub()

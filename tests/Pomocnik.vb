@@ -81,7 +81,7 @@ Friend Module Pomocnik
 
     ''' <summary>
     ''' A fleet placed down the board (orientation 0) through the pickers and the board's own
-    ''' handlers, on the boards of Form2 and GraSieciowa: picker, row, column.
+    ''' handlers, on a board of any game: picker, row, column.
     ''' </summary>
     Friend ReadOnly Flota As (picker As String, w As Integer, k As Integer)() = {
         ("DoubleBufferPanel5_MouseClick", 0, 0),
@@ -96,12 +96,12 @@ Friend Module Pomocnik
         New Point(0, 6), New Point(1, 6), New Point(0, 8), New Point(1, 8), New Point(5, 0), New Point(6, 0),
         New Point(4, 2), New Point(9, 9), New Point(9, 7), New Point(9, 5)}
 
-    Sub UstawFlote(f As Form)
+    Sub UstawFlote(f As Form, Optional plansza As String = "DoubleBufferPanel1", Optional margines As Integer = 10)
         For Each s In Flota
             Wywolaj(f, s.picker, f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            Dim p = Srodek(s.w, s.k, 10)
-            Klik(f, "DoubleBufferPanel1_MouseMove", MouseButtons.None, p.X, p.Y)
-            Klik(f, "DoubleBufferPanel1_MouseClick", MouseButtons.Left, p.X, p.Y)
+            Dim p = Srodek(s.w, s.k, margines)
+            Klik(f, plansza & "_MouseMove", MouseButtons.None, p.X, p.Y)
+            Klik(f, plansza & "_MouseClick", MouseButtons.Left, p.X, p.Y)
         Next
     End Sub
 End Module
