@@ -23,8 +23,7 @@ Public Class GraSieciowa
     Public mojaksywa As String
     Public ksywkaPrzeciwnika As String
     Public czasNaRuch As Integer = 0
-    Dim koniecgryAAA As Boolean = False
-    Dim koniecgryPoddalsie As Boolean = False
+    Dim koniecgry As Boolean = False
 
 
 #Region "Serwer"
@@ -199,7 +198,7 @@ Public Class GraSieciowa
 
             Timer2.Stop()
 
-            koniecgryAAA = True
+            koniecgry = True
 
             If serwerczynie = False Then
 
@@ -649,7 +648,7 @@ Public Class GraSieciowa
 
 
     Private Sub DoubleBufferPanel1_MouseMove(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel1.MouseMove
-        If koniecgryAAA = False Then
+        If koniecgry = False Then
 
             If graZaczeta = False Then
                 Dim bitxx As Bitmap = New Bitmap(bitglowna)
@@ -724,7 +723,7 @@ Public Class GraSieciowa
     End Sub
 
     Private Sub DoubleBufferPanel1_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel1.MouseClick
-        If koniecgryAAA = False Then
+        If koniecgry = False Then
             If graZaczeta = False Then
                 If e.Button = MouseButtons.Right Then
                     If statekFocus + 1 = 4 Then
@@ -1587,7 +1586,7 @@ Public Class GraSieciowa
 
     End Function
     Private Sub Form1_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
-        If koniecgryAAA = False Then
+        If koniecgry = False Then
 
             If graZaczeta = False Then
                 If e.Delta > 0 Then
@@ -1834,7 +1833,7 @@ Public Class GraSieciowa
     End Sub
 
     Private Sub DoubleBufferPanel6_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel6.MouseClick
-        If graZaczeta = True And koniecgryAAA = False Then
+        If graZaczeta = True And koniecgry = False Then
             If e.Button = MouseButtons.Left Then
 
                 Dim gg As Byte() = ConnectSendReceive(System.Text.Encoding.UTF8.GetBytes("%1"), adresIpKlienta, gport)
@@ -1924,7 +1923,7 @@ Public Class GraSieciowa
         gx12.Dispose()
 
         If zestawInnego = 0 Then
-            koniecgryAAA = True
+            koniecgry = True
             Timer7.Start()
             Dim bitglownavalue As Bitmap = New Bitmap(bitglownaGry)
             Dim bitglownavalue1 As Graphics = Graphics.FromImage(bitglownavalue)
@@ -1993,7 +1992,7 @@ Public Class GraSieciowa
         gx12.Dispose()
 
         If zestawInnego = 0 Then
-            koniecgryAAA = True
+            koniecgry = True
             generujstatkiGracza1()
             Timer6.Start()
             Dim bitglownavalue As Bitmap = New Bitmap(czystabitmapa2)
@@ -2120,7 +2119,7 @@ Public Class GraSieciowa
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         wyslijwiadomosc("@$%#$%9899#")
         Timer2.Stop()
-        koniecgryAAA = True
+        koniecgry = True
         Timer7.Start()
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click

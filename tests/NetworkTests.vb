@@ -99,7 +99,7 @@ Public Class NetworkTests
         Assert.Equal(pukania + 1, ala.Ile("9991#"))
         ' A click on the own fleet strip before any ship is placed loses nothing.
         Klik(f, "DoubleBufferPanel7_MouseClick", MouseButtons.Left, 5, 5)
-        Assert.False(Pole(f, "koniecgryAAA"))
+        Assert.False(Pole(f, "koniecgry"))
         UstawFlote(f)
         Dim gotowi = ala.Ile("7556#")
         f.Button3.PerformClick()
@@ -141,7 +141,7 @@ Public Class NetworkTests
                         Assert.True(Czekaj(Function() ala.Ile("7552#0|" & i) = 1, 10))
                         ala.Wyslij("7551#True|0|" & typy(i) & "|" & (p.X - 20) & "|" & (p.Y - 20))
                         Assert.True(Czekaj(Function() f.kolekcjaStatkow2.Count = 9 - i, 10))
-                        Assert.Equal(i = 9, CBool(Pole(f, "koniecgryAAA")))
+                        Assert.Equal(i = 9, CBool(Pole(f, "koniecgry")))
                     Next
                     ' No shot after the end, though the board takes the click.
                     Assert.True(Czekaj(Function() f.DoubleBufferPanel6.Enabled, 10))
@@ -159,20 +159,20 @@ Public Class NetworkTests
                     ' Game 2: Ala sinks Olek's whole fleet; the last ship ends his game.
                     f = Gra(menu, ala)
                     For Each c In KomorkiFloty
-                        Assert.False(Pole(f, "koniecgryAAA"))
+                        Assert.False(Pole(f, "koniecgry"))
                         Dim odpowiedzi = ala.Ile("7551#")
                         ala.Wyslij("7552#" & c.X & "|" & c.Y)
                         Assert.True(Czekaj(Function() ala.Ile("7551#") > odpowiedzi, 10))
                     Next
                     Assert.StartsWith("7551#True", ala.Ostatnia())
-                    Assert.True(Pole(f, "koniecgryAAA"))
+                    Assert.True(Pole(f, "koniecgry"))
                     f.Close()
 
                     ' Game 3: Ala surrenders, and Olek wins and sees it; Olek's surrender reaches
                     ' Ala; Ala leaves, and Olek is told.
                     f = Gra(menu, ala)
                     ala.Wyslij("@$%#$%9899#")
-                    Assert.True(Czekaj(Function() Pole(f, "koniecgryAAA"), 10))
+                    Assert.True(Czekaj(Function() Pole(f, "koniecgry"), 10))
                     Assert.True(f.Label2.Visible)
                     Assert.Equal("Gracz Ala poddał grę. Zwyciężyłeś!", f.Label2.Text)
                     f.Button1.PerformClick()
