@@ -25,11 +25,11 @@ Public Class Form1
     Dim kolekcjaStatkow As Collection 'czesc wspolna
     ''' <summary>
     ''' rects holds each cell's pixel rectangle. rectsgranicy holds ship cells plus the ring that
-    ''' blocks new ships. isSnakePart holds ship cells only, and previews skip them.
+    ''' blocks new ships. isShipPart holds ship cells only, and previews skip them.
     ''' </summary>
     Dim rects(,) As Rectangle
     Dim rectsgranicy(,) As Boolean
-    Dim isSnakePart(,) As Boolean
+    Dim isShipPart(,) As Boolean
     Dim ran As New Random
     ''' <summary>
     ''' Rotation 0 to 3. Values 0 and 2 place the ship downward, 1 and 3 to the right.
@@ -64,7 +64,7 @@ Public Class Form1
     Dim allowleftclick2 As Boolean = True
     Dim rects2(,) As Rectangle
     Dim rectsgranicy2(,) As Boolean
-    Dim isSnakePart2(,) As Boolean
+    Dim isShipPart2(,) As Boolean
 
     ''' <summary>
     ''' Intro state: tikacz flips the shake direction, and zderzenie marks that the boards have met.
@@ -136,7 +136,7 @@ Public Class Form1
 
         ReDim rects(9, 9)
         ReDim rectsgranicy(9, 9)
-        ReDim isSnakePart(9, 9)
+        ReDim isShipPart(9, 9)
 
         Dim mybrush As New SolidBrush(Color.FromArgb(60, 255, 255, 255))
 
@@ -146,7 +146,7 @@ Public Class Form1
                 ' col). Cells are 41 px wide on a 46 px pitch from a 10 px margin. Example:
                 ' rects(2, 3) sits at X 148, Y 102.
                 rects(i, j) = New Rectangle(10 + 46 * j, 10 + 46 * i, 41, 41)
-                isSnakePart(i, j) = False
+                isShipPart(i, j) = False
                 rectsgranicy(i, j) = False
                 ' Cell overlays go on bitglowna and bitglownaGry only. czystabitmapa stays bare
                 ' because the shooting code repaints the overlays onto a copy of it each time.
@@ -190,7 +190,7 @@ Public Class Form1
                         If rects(row, col).Location.Y - 2 <= e.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y Then
                             ' Cells that already hold a ship get no preview. In that case
                             ' allowDraw stays False and the cursor goes back to the arrow.
-                            If isSnakePart(row, col) = False Then
+                            If isShipPart(row, col) = False Then
                                 Dim bmp As New Bitmap(test)
                                 Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
@@ -320,7 +320,7 @@ Public Class Form1
                     For row As Integer = 0 To 9
                         If rects(row, col).Location.X - 2 <= e.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= e.X Then
                             If rects(row, col).Location.Y - 2 <= e.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y Then
-                                If isSnakePart(row, col) = False Then
+                                If isShipPart(row, col) = False Then
                                     Dim bmp As New Bitmap(test)
                                     Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
@@ -388,7 +388,7 @@ Public Class Form1
                         For row As Integer = 0 To 9
                             If rects(row, col).Location.X - 2 <= e.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= e.X Then
                                 If rects(row, col).Location.Y - 2 <= e.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y Then
-                                    If isSnakePart(row, col) = False Then
+                                    If isShipPart(row, col) = False Then
 
                                         Dim bmp As New Bitmap(test)
                                         If pozycjaStatku = 0 Then
@@ -400,7 +400,7 @@ Public Class Form1
                                             bmp.RotateFlip(RotateFlipType.Rotate90FlipX)
                                         End If
                                         ' This must come before the ship is recorded. It also
-                                        ' marks the anchor in isSnakePart, so a second click on
+                                        ' marks the anchor in isShipPart, so a second click on
                                         ' the same cell is skipped by the test above.
                                         blokujPanele(row, col)
 
@@ -415,7 +415,7 @@ Public Class Form1
                                             tempRectsArray.Add(rects(row, col))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
                                                 ' The cells listed here must be exactly those
-                                                ' blokujPanele marks in isSnakePart. Hits are
+                                                ' blokujPanele marks in isShipPart. Hits are
                                                 ' matched against this list, while placement
                                                 ' blocking uses the arrays.
                                                 tempRectsArray.Add(rects(row, col + 1))
@@ -767,7 +767,7 @@ Public Class Form1
         ' up to eight neighbours.
         If statekFocus = 2 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             If x + 1 <= 9 Then
                 rectsgranicy(x + 1, y) = True
             Else
@@ -800,15 +800,15 @@ Public Class Form1
 
         ElseIf statekFocus = 3 Then
 
-            ' Type 3 is the two-cell ship. isSnakePart marks only the ship's cells, and
+            ' Type 3 is the two-cell ship. isShipPart marks only the ship's cells, and
             ' rectsgranicy marks the ship together with its ring.
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             ' Vertical: cells (x, y) and (x+1, y). Example: an anchor at (3, 5) marks the ring
             ' over rows 2 to 5 and columns 4 to 6.
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 If y + 1 <= 9 Then
                     rectsgranicy(x, y + 1) = True
                     rectsgranicy(x + 1, y + 1) = True
@@ -842,7 +842,7 @@ Public Class Form1
                 ' Horizontal: cells (x, y) and (x, y+1), with the ring over columns y-1 to y+2 and
                 ' rows x-1 to x+1.
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
 
                 If x + 1 <= 9 Then
                     rectsgranicy(x + 1, y) = True
@@ -879,14 +879,14 @@ Public Class Form1
         ElseIf statekFocus = 1 Then
 
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             ' Vertical three-cell ship, rows x to x+2. The ring row below is x+3 and is skipped at
             ' the bottom edge.
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
 
 
                 If y + 1 <= 9 Then
@@ -922,9 +922,9 @@ Public Class Form1
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
 
 
                 If x + 1 <= 9 Then
@@ -962,16 +962,16 @@ Public Class Form1
         ElseIf statekFocus = 0 Then
 
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             ' Vertical four-cell ship. Example: anchor (6, 2) fills rows 6 to 9. Since x + 4 = 10,
             ' no ring row is written below, and the ring covers rows 5 to 9 and columns 1 to 3.
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
                 rectsgranicy(x + 3, y) = True
-                isSnakePart(x + 3, y) = True
+                isShipPart(x + 3, y) = True
 
                 If y + 1 <= 9 Then
                     rectsgranicy(x, y + 1) = True
@@ -1010,11 +1010,11 @@ Public Class Form1
                 ' Horizontal four-cell ship, columns y to y+3, with the ring from column y-1 to
                 ' y+4 where those exist.
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
                 rectsgranicy(x, y + 3) = True
-                isSnakePart(x, y + 3) = True
+                isShipPart(x, y + 3) = True
 
                 If x + 1 <= 9 Then
                     rectsgranicy(x + 1, y) = True
@@ -1134,7 +1134,7 @@ Public Class Form1
                         ' taken from the mouse position in DoubleBufferPanel1's own coordinates.
                         If rects(row, col).Location.X - 2 <= m.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= m.X Then
                             If rects(row, col).Location.Y - 2 <= m.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= m.Y Then
-                                If isSnakePart(row, col) = False Then
+                                If isShipPart(row, col) = False Then
                                     Dim bmp As New Bitmap(test)
                                     Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
@@ -1198,7 +1198,7 @@ Public Class Form1
                         ' Likewise, in DoubleBufferPanel6's own coordinates.
                         If rects2(row, col).Location.X - 2 <= m.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= m.X Then
                             If rects2(row, col).Location.Y - 2 <= m.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= m.Y Then
-                                If isSnakePart2(row, col) = False Then
+                                If isShipPart2(row, col) = False Then
                                     Dim bmp As New Bitmap(test2)
                                     Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
@@ -1290,7 +1290,7 @@ Public Class Form1
 
         ReDim rects2(9, 9)
         ReDim rectsgranicy2(9, 9)
-        ReDim isSnakePart2(9, 9)
+        ReDim isShipPart2(9, 9)
 
         Dim mybrush As New SolidBrush(Color.FromArgb(60, 255, 255, 255))
 
@@ -1300,7 +1300,7 @@ Public Class Form1
                 ' player 1's. Each board's hit and miss lists must only be compared with its own
                 ' rects array.
                 rects2(i, j) = New Rectangle(12 + 46 * j, 12 + 46 * i, 40, 40)
-                isSnakePart2(i, j) = False
+                isShipPart2(i, j) = False
                 rectsgranicy2(i, j) = False
                 myGraphic.FillRectangle(mybrush, rects2(i, j))
                 myGraphic2.FillRectangle(mybrush, rects2(i, j))
@@ -1323,7 +1323,7 @@ Public Class Form1
                 For row As Integer = 0 To 9
                     If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                         If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
-                            If isSnakePart2(row, col) = False Then
+                            If isShipPart2(row, col) = False Then
                                 Dim bmp As New Bitmap(test2)
                                 Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
@@ -1951,7 +1951,7 @@ Public Class Form1
                     For row As Integer = 0 To 9
                         If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                             If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
-                                If isSnakePart2(row, col) = False Then
+                                If isShipPart2(row, col) = False Then
                                     Dim bmp As New Bitmap(test2)
                                     Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
@@ -2015,7 +2015,7 @@ Public Class Form1
                         For row As Integer = 0 To 9
                             If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                                 If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
-                                    If isSnakePart2(row, col) = False Then
+                                    If isShipPart2(row, col) = False Then
                                         Dim bmp As New Bitmap(test2)
                                         If pozycjaStatku2 = 0 Then
                                         ElseIf pozycjaStatku2 = 1 Then
@@ -2261,7 +2261,7 @@ Public Class Form1
         ' must only run for an anchor that sprawdezczymozna2 accepted.
         If statekFocus = 2 Then
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If x + 1 <= 9 Then
                 rectsgranicy2(x + 1, y) = True
             Else
@@ -2295,10 +2295,10 @@ Public Class Form1
         ElseIf statekFocus = 3 Then
 
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 If y + 1 <= 9 Then
                     rectsgranicy2(x, y + 1) = True
                     rectsgranicy2(x + 1, y + 1) = True
@@ -2330,7 +2330,7 @@ Public Class Form1
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
 
                 If x + 1 <= 9 Then
                     rectsgranicy2(x + 1, y) = True
@@ -2367,12 +2367,12 @@ Public Class Form1
         ElseIf statekFocus = 1 Then
 
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 rectsgranicy2(x + 2, y) = True
-                isSnakePart2(x + 2, y) = True
+                isShipPart2(x + 2, y) = True
 
 
                 If y + 1 <= 9 Then
@@ -2408,9 +2408,9 @@ Public Class Form1
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
                 rectsgranicy2(x, y + 2) = True
-                isSnakePart2(x, y + 2) = True
+                isShipPart2(x, y + 2) = True
 
 
                 If x + 1 <= 9 Then
@@ -2448,14 +2448,14 @@ Public Class Form1
         ElseIf statekFocus = 0 Then
 
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 rectsgranicy2(x + 2, y) = True
-                isSnakePart2(x + 2, y) = True
+                isShipPart2(x + 2, y) = True
                 rectsgranicy2(x + 3, y) = True
-                isSnakePart2(x + 3, y) = True
+                isShipPart2(x + 3, y) = True
 
                 If y + 1 <= 9 Then
                     rectsgranicy2(x, y + 1) = True
@@ -2492,11 +2492,11 @@ Public Class Form1
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
                 rectsgranicy2(x, y + 2) = True
-                isSnakePart2(x, y + 2) = True
+                isShipPart2(x, y + 2) = True
                 rectsgranicy2(x, y + 3) = True
-                isSnakePart2(x, y + 3) = True
+                isShipPart2(x, y + 3) = True
 
                 If x + 1 <= 9 Then
                     rectsgranicy2(x + 1, y) = True

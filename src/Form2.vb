@@ -25,10 +25,10 @@ Public Class Form2
     Dim rects(,) As Rectangle
     ''' <summary>
     ''' rectsgranicy marks ship cells and their 8-neighbour ring, where no new ship may go.
-    ''' isSnakePart marks ship cells only.
+    ''' isShipPart marks ship cells only.
     ''' </summary>
     Dim rectsgranicy(,) As Boolean
-    Dim isSnakePart(,) As Boolean
+    Dim isShipPart(,) As Boolean
     Dim ran As New Random
     ''' <summary>
     ''' Orientation 0–3. Orientations 0 and 2 run along the first index (down the screen), and 1 and
@@ -52,7 +52,7 @@ Public Class Form2
     Dim allowleftclick2 As Boolean = True
     Public rects2(,) As Rectangle
     Public rectsgranicy2(,) As Boolean
-    Public isSnakePart2(,) As Boolean
+    Public isShipPart2(,) As Boolean
     ''' <summary>
     ''' Grid points of hits on the ship the computer is hunting, in firing order. The list is
     ''' cleared when that ship sinks.
@@ -122,7 +122,7 @@ Public Class Form2
         'kolory kwadracikow
         ReDim rects(9, 9)
         ReDim rectsgranicy(9, 9)
-        ReDim isSnakePart(9, 9)
+        ReDim isShipPart(9, 9)
         'solidbrush
         Dim sb As New SolidBrush(Color.FromArgb(60, 255, 255, 255))
         'RYSOWANIE PIERWSZEJ PLANSZY 
@@ -130,7 +130,7 @@ Public Class Form2
             For x As Integer = 0 To 9
                 'PLANSZA 1 
                 rects(x, y) = (New Rectangle(10 + (y * 46), 10 + (x * 46), 41, 41))
-                isSnakePart(x, y) = False
+                isShipPart(x, y) = False
                 rectsgranicy(x, y) = False
                 g.FillRectangle(sb, rects(x, y))
                 g1.FillRectangle(sb, rects(x, y))
@@ -169,7 +169,7 @@ Public Class Form2
                     ' the next one (Left 56) accepts 54–99.
                     If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                         If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
-                            If isSnakePart(x, y) = False Then
+                            If isShipPart(x, y) = False Then
                                 Dim tmpt As Bitmap = New Bitmap(test)
                                 Dim czymamycos As Boolean = sprawdezczymozna(x, y)
                                 If czymamycos = False Then
@@ -267,7 +267,7 @@ Public Class Form2
                     For x As Integer = 0 To 9
                         If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                             If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
-                                If isSnakePart(x, y) = False Then
+                                If isShipPart(x, y) = False Then
                                     Dim tmpt As Bitmap = New Bitmap(test)
 
                                     Dim czymamycos As Boolean = sprawdezczymozna(x, y)
@@ -326,7 +326,7 @@ Public Class Form2
             ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
                 ' allowleftclick is the verdict computed by the last preview (mouse move, right
                 ' click or wheel) for the cell under the cursor at that time. The click does not
-                ' rerun sprawdezczymozna. It relies on that preview and on the isSnakePart test
+                ' rerun sprawdezczymozna. It relies on that preview and on the isShipPart test
                 ' below.
                 If allowleftclick = True Then
                     'KLIKNIECIE LEWYM  PRZYCISKIEM LEWYM STAWIANIE JESLI MOZNA 
@@ -339,7 +339,7 @@ Public Class Form2
                         For x As Integer = 0 To 9
                             If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                                 If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
-                                    If isSnakePart(x, y) = False Then
+                                    If isShipPart(x, y) = False Then
                                         Dim danyStatek As Image = New Bitmap(test)
                                         ' jesli mamy pionowo bedzie odwrocony o 90 stopni
                                         If pozycjaStatku = 0 Then
@@ -536,7 +536,7 @@ Public Class Form2
 
 
     ''' <summary>
-    ''' Marks a newly placed ship at anchor (x, y). Its own cells go into isSnakePart. Those cells
+    ''' Marks a newly placed ship at anchor (x, y). Its own cells go into isShipPart. Those cells
     ''' plus their full 8-neighbour ring go into rectsgranicy, clipped to the board. This ring is
     ''' what stops ships from touching, even diagonally. Example: a one-cell ship at (0,0) blocks
     ''' (0,0), (1,0), (0,1) and (1,1).
@@ -545,7 +545,7 @@ Public Class Form2
         'BLOKOWANIE MIEJSC OBOK STATKÓW 
         If statekFocus = 2 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             If (x + 1) > 9 Then
                 'do nothing 
             Else
@@ -586,12 +586,12 @@ Public Class Form2
         ElseIf statekFocus = 3 Then
             'follow pattern and block ' CASE PIERWSZY DODAJEMY PARAMETRY 
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 ' The ship's own cells along its axis are written without range checks. The caller
                 ' must have verified through sprawdezczymozna that they fit.
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -628,7 +628,7 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else
@@ -668,13 +668,13 @@ Public Class Form2
             End If
         ElseIf statekFocus = 1 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
 
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -713,9 +713,9 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else
@@ -755,15 +755,15 @@ Public Class Form2
             End If
         ElseIf statekFocus = 0 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
 
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
                 rectsgranicy(x + 3, y) = True
-                isSnakePart(x + 3, y) = True
+                isShipPart(x + 3, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -804,11 +804,11 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
                 rectsgranicy(x, y + 3) = True
-                isSnakePart(x, y + 3) = True
+                isShipPart(x, y + 3) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else
@@ -1031,7 +1031,7 @@ Public Class Form2
                     ' taken from the mouse position in the board panel's own coordinates.
                     If rects(x, y).Location.X - 2 <= m.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= m.X Then
                         If rects(x, y).Location.Y - 2 <= m.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= m.Y Then
-                            If isSnakePart(x, y) = False Then
+                            If isShipPart(x, y) = False Then
                                 Dim tmpt As Bitmap = New Bitmap(test)
                                 Dim czymamycos As Boolean = sprawdezczymozna(x, y)
                                 If czymamycos = False Then
@@ -1115,7 +1115,7 @@ Public Class Form2
         'kolory kwadracikow
         ReDim rects2(9, 9)
         ReDim rectsgranicy2(9, 9)
-        ReDim isSnakePart2(9, 9)
+        ReDim isShipPart2(9, 9)
         'solidbrush
         Dim sb As New SolidBrush(Color.FromArgb(60, 255, 255, 255))
         For y As Integer = 0 To 9
@@ -1123,7 +1123,7 @@ Public Class Form2
                 ' Board 2 uses a 12-px margin and 40-px cells on the same 46-px pitch. The last
                 ' cell ends at 12 + 9×46 + 40 = 466.
                 rects2(x, y) = (New Rectangle(12 + (y * 46), 12 + (x * 46), 40, 40))
-                isSnakePart2(x, y) = False
+                isShipPart2(x, y) = False
                 rectsgranicy2(x, y) = False
                 g.FillRectangle(sb, rects2(x, y))
             Next
@@ -1794,7 +1794,7 @@ Public Class Form2
                     If listapudlo.Contains(rects(x, y)) = False And trafione.Contains(rects(x, y)) = False Then
                         ' Unfired ship cells are left without the white overlay so the player's
                         ' own ship images on czystabitmapa stay clear.
-                        If isSnakePart(x, y) = False Then
+                        If isShipPart(x, y) = False Then
                             gs.FillRectangle(solidtmpgraf1, rects(x, y))
                         End If
 
@@ -1966,7 +1966,7 @@ Public Class Form2
         'BLOKOWANIE MIEJSC OBOK STATKÓW 
         If statekFocus2 = 2 Then
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If (x + 1) > 9 Then
                 'do nothing 
             Else
@@ -2006,10 +2006,10 @@ Public Class Form2
         ElseIf statekFocus2 = 3 Then
             'follow pattern and block ' CASE PIERWSZY DODAJEMY PARAMETRY 
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -2046,7 +2046,7 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else
@@ -2086,13 +2086,13 @@ Public Class Form2
             End If
         ElseIf statekFocus2 = 1 Then
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
 
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 rectsgranicy2(x + 2, y) = True
-                isSnakePart2(x + 2, y) = True
+                isShipPart2(x + 2, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -2131,9 +2131,9 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
                 rectsgranicy2(x, y + 2) = True
-                isSnakePart2(x, y + 2) = True
+                isShipPart2(x, y + 2) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else
@@ -2173,15 +2173,15 @@ Public Class Form2
             End If
         ElseIf statekFocus2 = 0 Then
             rectsgranicy2(x, y) = True
-            isSnakePart2(x, y) = True
+            isShipPart2(x, y) = True
 
             If pozycjaStatku2 = 0 Or pozycjaStatku2 = 2 Then
                 rectsgranicy2(x + 1, y) = True
-                isSnakePart2(x + 1, y) = True
+                isShipPart2(x + 1, y) = True
                 rectsgranicy2(x + 2, y) = True
-                isSnakePart2(x + 2, y) = True
+                isShipPart2(x + 2, y) = True
                 rectsgranicy2(x + 3, y) = True
-                isSnakePart2(x + 3, y) = True
+                isShipPart2(x + 3, y) = True
                 If (y + 1) > 9 Then
                     'do nothing
                 Else
@@ -2222,11 +2222,11 @@ Public Class Form2
                 End If
             Else
                 rectsgranicy2(x, y + 1) = True
-                isSnakePart2(x, y + 1) = True
+                isShipPart2(x, y + 1) = True
                 rectsgranicy2(x, y + 2) = True
-                isSnakePart2(x, y + 2) = True
+                isShipPart2(x, y + 2) = True
                 rectsgranicy2(x, y + 3) = True
-                isSnakePart2(x, y + 3) = True
+                isShipPart2(x, y + 3) = True
                 If (x + 1) > 9 Then
                     'do nothing
                 Else

@@ -376,7 +376,7 @@ Public Class GraSieciowa
         Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
         For j As Integer = 0 To 9 Step 1
             For i As Integer = 0 To 9 Step 1
-                If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isSnakePart(i, j) = False Then
+                If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isShipPart(i, j) = False Then
                     grafika.FillRectangle(pedzelBialy, rects(i, j))
                 End If
                 If trafione.Contains(rects(i, j)) Then
@@ -661,7 +661,7 @@ Public Class GraSieciowa
                     For i As Integer = 0 To 9 Step 1
 
                         If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
-                            If isSnakePart(i, j) = False Then
+                            If isShipPart(i, j) = False Then
                                 Dim kolorSSD As Bitmap = New Bitmap(test)
                                 Dim stage As Boolean = sprawdezczymozna(i, j)
                                 If stage = False Then
@@ -750,7 +750,7 @@ Public Class GraSieciowa
                         For i As Integer = 0 To 9 Step 1
 
                             If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
-                                If isSnakePart(i, j) = False Then
+                                If isShipPart(i, j) = False Then
                                     Dim kolorSSD As Bitmap = New Bitmap(test)
                                     Dim stage As Boolean = sprawdezczymozna(i, j)
                                     If stage = False Then
@@ -820,7 +820,7 @@ Public Class GraSieciowa
                             For i As Integer = 0 To 9 Step 1
 
                                 If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
-                                    If isSnakePart(i, j) = False Then
+                                    If isShipPart(i, j) = False Then
                                         Dim kolorSSD As Bitmap = New Bitmap(test)
                                         Dim kolorSSD2 As Bitmap = New Bitmap(test)
                                         If pozycjaStatku = 0 Then
@@ -1094,7 +1094,7 @@ Public Class GraSieciowa
     Private Sub blokujPanele(ByVal x As Integer, ByVal y As Integer)
         If statekFocus = 2 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
 
             If x + 1 <= 9 Then
                 rectsgranicy(x + 1, y) = True
@@ -1134,10 +1134,10 @@ Public Class GraSieciowa
 
         ElseIf statekFocus = 3 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 If y + 1 <= 9 Then
 
                     rectsgranicy(x, y + 1) = True
@@ -1178,7 +1178,7 @@ Public Class GraSieciowa
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
 
                 If x + 1 <= 9 Then
 
@@ -1224,12 +1224,12 @@ Public Class GraSieciowa
 
         ElseIf statekFocus = 1 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
 
                 If y + 1 <= 9 Then
 
@@ -1273,9 +1273,9 @@ Public Class GraSieciowa
                 End If
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
                 If x + 1 <= 9 Then
 
                     rectsgranicy(x + 1, y) = True
@@ -1321,16 +1321,16 @@ Public Class GraSieciowa
 
         ElseIf statekFocus = 0 Then
             rectsgranicy(x, y) = True
-            isSnakePart(x, y) = True
+            isShipPart(x, y) = True
 
 
             If pozycjaStatku = 0 Or pozycjaStatku = 2 Then
                 rectsgranicy(x + 1, y) = True
-                isSnakePart(x + 1, y) = True
+                isShipPart(x + 1, y) = True
                 rectsgranicy(x + 2, y) = True
-                isSnakePart(x + 2, y) = True
+                isShipPart(x + 2, y) = True
                 rectsgranicy(x + 3, y) = True
-                isSnakePart(x + 3, y) = True
+                isShipPart(x + 3, y) = True
                 If y + 1 <= 9 Then
 
                     rectsgranicy(x, y + 1) = True
@@ -1376,11 +1376,11 @@ Public Class GraSieciowa
 
             Else
                 rectsgranicy(x, y + 1) = True
-                isSnakePart(x, y + 1) = True
+                isShipPart(x, y + 1) = True
                 rectsgranicy(x, y + 2) = True
-                isSnakePart(x, y + 2) = True
+                isShipPart(x, y + 2) = True
                 rectsgranicy(x, y + 3) = True
-                isSnakePart(x, y + 3) = True
+                isShipPart(x, y + 3) = True
                 If x + 1 <= 9 Then
 
                     rectsgranicy(x + 1, y) = True
@@ -1627,7 +1627,7 @@ Public Class GraSieciowa
                 For j As Integer = 0 To 9 Step 1
                     For i As Integer = 0 To 9 Step 1
                         If rects(i, j).Location.X - 2 <= m.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= m.X And rects(i, j).Location.Y - 2 <= m.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= m.Y Then
-                            If isSnakePart(i, j) = False Then
+                            If isShipPart(i, j) = False Then
                                 Dim kolorSSD As Bitmap = New Bitmap(test)
                                 Dim stage As Boolean = sprawdezczymozna(i, j)
                                 If stage = False Then
@@ -1688,7 +1688,7 @@ Public Class GraSieciowa
     Dim rects(,) As Rectangle
     Dim kolekcjaStatkow As Microsoft.VisualBasic.Collection
     Dim rectsgranicy(,) As Boolean
-    Dim isSnakePart(,) As Boolean
+    Dim isShipPart(,) As Boolean
     Dim bitglowna As Bitmap = New Bitmap(478, 478)
     Dim bitglownaGry As Bitmap = New Bitmap(478, 478)
     Dim czystabitmapa As Bitmap = New Bitmap(478, 478)
@@ -1722,7 +1722,7 @@ Public Class GraSieciowa
         End If
         ReDim rects(9, 9)
         ReDim rectsgranicy(9, 9)
-        ReDim isSnakePart(9, 9)
+        ReDim isShipPart(9, 9)
 
 
         Dim bg As SolidBrush = New SolidBrush(Color.FromArgb(60, Color.White))
@@ -1730,7 +1730,7 @@ Public Class GraSieciowa
         For j As Integer = 0 To 9 Step 1
             For i As Integer = 0 To 9 Step 1
                 rects(i, j) = New Rectangle(10 + 46 * j, 10 + 46 * i, 41, 41)
-                isSnakePart(i, j) = False
+                isShipPart(i, j) = False
                 rectsgranicy(i, j) = False
                 g.FillRectangle(bg, rects(i, j))
 
@@ -1781,7 +1781,7 @@ Public Class GraSieciowa
         End If
         ReDim rects2(9, 9)
         ReDim rectsgranicy2(9, 9)
-        ReDim isSnakePart2(9, 9)
+        ReDim isShipPart2(9, 9)
 
 
         Dim bg As SolidBrush = New SolidBrush(Color.FromArgb(60, Color.White))
@@ -1789,7 +1789,7 @@ Public Class GraSieciowa
         For j As Integer = 0 To 9 Step 1
             For i As Integer = 0 To 9 Step 1
                 rects2(i, j) = New Rectangle(12 + 46 * j, 12 + 46 * i, 40, 40)
-                isSnakePart2(i, j) = False
+                isShipPart2(i, j) = False
                 rectsgranicy2(i, j) = False
                 g.FillRectangle(bg, rects2(i, j))
 
@@ -1804,7 +1804,7 @@ Public Class GraSieciowa
     Dim allowleftclick2 As Boolean = True
     Public rects2(,) As Rectangle
     Dim rectsgranicy2(,) As Boolean
-    Dim isSnakePart2(,) As Boolean
+    Dim isShipPart2(,) As Boolean
 
     Private Sub DoubleBufferPanel6_MouseMove(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel6.MouseMove
         Dim bit3 As Bitmap = New Bitmap(bitglowna2)
@@ -1932,7 +1932,7 @@ Public Class GraSieciowa
                 For i As Integer = 0 To 9 Step 1
 
 
-                    If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isSnakePart(i, j) = False Then
+                    If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isShipPart(i, j) = False Then
                         bitglownavalue1.FillRectangle(bitglownavalue1a21, rects(i, j))
                     End If
 
@@ -2087,7 +2087,7 @@ Public Class GraSieciowa
             For i As Integer = 0 To 9 Step 1
 
 
-                If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isSnakePart(i, j) = False Then
+                If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isShipPart(i, j) = False Then
                     bitglownavalue111.FillRectangle(bitglownavalue1af21, rects(i, j))
                 End If
 
