@@ -36,7 +36,7 @@ Public Class Form1
     ''' </summary>
     Dim pozycjaStatku As Integer = 0
     Dim jestemwedycji As Boolean = False
-    Dim test As Image = My.Resources.statek4_mini
+    Dim wybranyStatek As Image = My.Resources.statek4_mini
     ''' <summary>
     ''' Result of the last preview on board 1. A left click places a ship only while it is True.
     ''' </summary>
@@ -60,7 +60,7 @@ Public Class Form1
     Dim kolekcjaStatkow2 As Collection
     Dim pozycjaStatku2 As Integer = 0
     Dim jestemwedycji2 As Boolean = False
-    Dim test2 As Image = My.Resources.statek4_mini
+    Dim wybranyStatek2 As Image = My.Resources.statek4_mini
     Dim allowleftclick2 As Boolean = True
     Dim rects2(,) As Rectangle
     Dim rectsgranicy2(,) As Boolean
@@ -191,7 +191,7 @@ Public Class Form1
                             ' Cells that already hold a ship get no preview. In that case
                             ' allowDraw stays False and the cursor goes back to the arrow.
                             If isShipPart(row, col) = False Then
-                                Dim bmp As New Bitmap(test)
+                                Dim bmp As New Bitmap(wybranyStatek)
                                 Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
                                 If czymozna = False Then
@@ -302,13 +302,13 @@ Public Class Form1
                 End If
 
                 If statekFocus = 3 Then
-                    test = My.Resources.statek2_mini
+                    wybranyStatek = My.Resources.statek2_mini
                 ElseIf statekFocus = 2 Then
-                    test = My.Resources.Statek1_min
+                    wybranyStatek = My.Resources.Statek1_min
                 ElseIf statekFocus = 1 Then
-                    test = My.Resources.statek3_mini
+                    wybranyStatek = My.Resources.statek3_mini
                 ElseIf statekFocus = 0 Then
-                    test = My.Resources.statek4_mini
+                    wybranyStatek = My.Resources.statek4_mini
                 End If
 
                 Dim temp As New Bitmap(bitglowna)
@@ -321,7 +321,7 @@ Public Class Form1
                         If rects(row, col).Location.X - 2 <= e.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= e.X Then
                             If rects(row, col).Location.Y - 2 <= e.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y Then
                                 If isShipPart(row, col) = False Then
-                                    Dim bmp As New Bitmap(test)
+                                    Dim bmp As New Bitmap(wybranyStatek)
                                     Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
                                     If czymozna = False Then
@@ -390,7 +390,7 @@ Public Class Form1
                                 If rects(row, col).Location.Y - 2 <= e.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= e.Y Then
                                     If isShipPart(row, col) = False Then
 
-                                        Dim bmp As New Bitmap(test)
+                                        Dim bmp As New Bitmap(wybranyStatek)
                                         If pozycjaStatku = 0 Then
                                         ElseIf pozycjaStatku = 1 Then
                                             bmp.RotateFlip(RotateFlipType.Rotate270FlipX)
@@ -684,8 +684,8 @@ Public Class Form1
         ' for both players.
         pozycjaStatku = 0
         statekFocus = 3
-        test = My.Resources.statek2_mini
-        test2 = My.Resources.statek2_mini
+        wybranyStatek = My.Resources.statek2_mini
+        wybranyStatek2 = My.Resources.statek2_mini
         DoubleBufferPanel2.BackColor = Color.FromArgb(128, 255, 128)
         ' A red panel keeps its colour, because red marks a filled quota. The test works because
         ' red is always assigned as Color.Red; Color equality also compares the known-colour name,
@@ -705,8 +705,8 @@ Public Class Form1
     Private Sub DoubleBufferPanel3_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel3.MouseClick
         pozycjaStatku = 0
         statekFocus = 2
-        test = My.Resources.Statek1_min
-        test2 = My.Resources.Statek1_min
+        wybranyStatek = My.Resources.Statek1_min
+        wybranyStatek2 = My.Resources.Statek1_min
         If Not DoubleBufferPanel2.BackColor = Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
         End If
@@ -722,8 +722,8 @@ Public Class Form1
     Private Sub DoubleBufferPanel4_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel4.MouseClick
         pozycjaStatku = 0
         statekFocus = 1
-        test = My.Resources.statek3_mini
-        test2 = My.Resources.statek3_mini
+        wybranyStatek = My.Resources.statek3_mini
+        wybranyStatek2 = My.Resources.statek3_mini
         If Not DoubleBufferPanel2.BackColor = Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
         End If
@@ -740,8 +740,8 @@ Public Class Form1
     Private Sub DoubleBufferPanel5_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel5.MouseClick
         pozycjaStatku = 0
         statekFocus = 0
-        test = My.Resources.statek4_mini
-        test2 = My.Resources.statek4_mini
+        wybranyStatek = My.Resources.statek4_mini
+        wybranyStatek2 = My.Resources.statek4_mini
         If Not DoubleBufferPanel2.BackColor = Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
         End If
@@ -1080,7 +1080,7 @@ Public Class Form1
         DoubleBufferPanel3.BackColor = Color.Transparent
         DoubleBufferPanel2.BackColor = Color.Transparent
 
-        test2 = My.Resources.statek4_mini
+        wybranyStatek2 = My.Resources.statek4_mini
 
         ukladagracz1 = False
     End Sub
@@ -1135,7 +1135,7 @@ Public Class Form1
                         If rects(row, col).Location.X - 2 <= m.X And rects(row, col).Location.X + rects(row, col).Width + 2 >= m.X Then
                             If rects(row, col).Location.Y - 2 <= m.Y And rects(row, col).Location.Y + rects(row, col).Height + 2 >= m.Y Then
                                 If isShipPart(row, col) = False Then
-                                    Dim bmp As New Bitmap(test)
+                                    Dim bmp As New Bitmap(wybranyStatek)
                                     Dim czymozna As Boolean = sprawdezczymozna(row, col)
 
                                     If czymozna = False Then
@@ -1199,7 +1199,7 @@ Public Class Form1
                         If rects2(row, col).Location.X - 2 <= m.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= m.X Then
                             If rects2(row, col).Location.Y - 2 <= m.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= m.Y Then
                                 If isShipPart2(row, col) = False Then
-                                    Dim bmp As New Bitmap(test2)
+                                    Dim bmp As New Bitmap(wybranyStatek2)
                                     Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
                                     If czymozna = False Then
@@ -1324,7 +1324,7 @@ Public Class Form1
                     If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                         If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
                             If isShipPart2(row, col) = False Then
-                                Dim bmp As New Bitmap(test2)
+                                Dim bmp As New Bitmap(wybranyStatek2)
                                 Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
                                 If czymozna = False Then
@@ -1934,13 +1934,13 @@ Public Class Form1
                 End If
 
                 If statekFocus = 3 Then
-                    test2 = My.Resources.statek2_mini
+                    wybranyStatek2 = My.Resources.statek2_mini
                 ElseIf statekFocus = 2 Then
-                    test2 = My.Resources.Statek1_min
+                    wybranyStatek2 = My.Resources.Statek1_min
                 ElseIf statekFocus = 1 Then
-                    test2 = My.Resources.statek3_mini
+                    wybranyStatek2 = My.Resources.statek3_mini
                 ElseIf statekFocus = 0 Then
-                    test2 = My.Resources.statek4_mini
+                    wybranyStatek2 = My.Resources.statek4_mini
                 End If
 
                 Dim temp As New Bitmap(bitglowna2)
@@ -1952,7 +1952,7 @@ Public Class Form1
                         If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                             If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
                                 If isShipPart2(row, col) = False Then
-                                    Dim bmp As New Bitmap(test2)
+                                    Dim bmp As New Bitmap(wybranyStatek2)
                                     Dim czymozna As Boolean = sprawdezczymozna2(row, col)
 
                                     If czymozna = False Then
@@ -2016,7 +2016,7 @@ Public Class Form1
                             If rects2(row, col).Location.X - 2 <= e.X And rects2(row, col).Location.X + rects2(row, col).Width + 2 >= e.X Then
                                 If rects2(row, col).Location.Y - 2 <= e.Y And rects2(row, col).Location.Y + rects2(row, col).Height + 2 >= e.Y Then
                                     If isShipPart2(row, col) = False Then
-                                        Dim bmp As New Bitmap(test2)
+                                        Dim bmp As New Bitmap(wybranyStatek2)
                                         If pozycjaStatku2 = 0 Then
                                         ElseIf pozycjaStatku2 = 1 Then
                                             bmp.RotateFlip(RotateFlipType.Rotate270FlipX)

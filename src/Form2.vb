@@ -39,7 +39,7 @@ Public Class Form2
     ''' <summary>
     ''' Unrotated image of the selected type, used to build the placement ghost.
     ''' </summary>
-    Private test As Image = My.Resources.statek4_mini
+    Private wybranyStatek As Image = My.Resources.statek4_mini
     Dim allowleftclick As Boolean = True
     Dim graZaczeta As Boolean = False
 
@@ -48,7 +48,7 @@ Public Class Form2
     Public kolekcjaStatkow2 As Collection
     Dim pozycjaStatku2 As Integer = 0
     Dim jestemwedycji2 As Boolean = False
-    Private test2 As Image = My.Resources.statek4_mini
+    Private wybranyStatek2 As Image = My.Resources.statek4_mini
     Dim allowleftclick2 As Boolean = True
     Public rects2(,) As Rectangle
     Public rectsgranicy2(,) As Boolean
@@ -170,7 +170,7 @@ Public Class Form2
                     If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                         If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
                             If isShipPart(x, y) = False Then
-                                Dim tmpt As Bitmap = New Bitmap(test)
+                                Dim tmpt As Bitmap = New Bitmap(wybranyStatek)
                                 Dim czymamycos As Boolean = sprawdezczymozna(x, y)
                                 If czymamycos = False Then
                                     allowleftclick = True
@@ -250,13 +250,13 @@ Public Class Form2
                 ' The type-to-image pairing must match the picker panels: 0 statek4_mini, 1
                 ' statek3_mini, 2 Statek1_min, 3 statek2_mini.
                 If statekFocus = 3 Then
-                    test = My.Resources.statek2_mini
+                    wybranyStatek = My.Resources.statek2_mini
                 ElseIf statekFocus = 2 Then
-                    test = My.Resources.Statek1_min
+                    wybranyStatek = My.Resources.Statek1_min
                 ElseIf statekFocus = 1 Then
-                    test = My.Resources.statek3_mini
+                    wybranyStatek = My.Resources.statek3_mini
                 ElseIf statekFocus = 0 Then
-                    test = My.Resources.statek4_mini
+                    wybranyStatek = My.Resources.statek4_mini
                 End If
                 '*************************************************
                 Dim tmp As Bitmap = New Bitmap(bitglowna)
@@ -268,7 +268,7 @@ Public Class Form2
                         If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                             If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
                                 If isShipPart(x, y) = False Then
-                                    Dim tmpt As Bitmap = New Bitmap(test)
+                                    Dim tmpt As Bitmap = New Bitmap(wybranyStatek)
 
                                     Dim czymamycos As Boolean = sprawdezczymozna(x, y)
 
@@ -340,7 +340,7 @@ Public Class Form2
                             If rects(x, y).Location.X - 2 <= e.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= e.X Then
                                 If rects(x, y).Location.Y - 2 <= e.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= e.Y Then
                                     If isShipPart(x, y) = False Then
-                                        Dim danyStatek As Image = New Bitmap(test)
+                                        Dim danyStatek As Image = New Bitmap(wybranyStatek)
                                         ' jesli mamy pionowo bedzie odwrocony o 90 stopni
                                         If pozycjaStatku = 0 Then
                                             ' do nothing
@@ -465,8 +465,8 @@ Public Class Form2
     Private Sub DoubleBufferPanel2_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel2.MouseClick
         pozycjaStatku = 0
         statekFocus = 3
-        test = My.Resources.statek2_mini
-        test2 = My.Resources.statek2_mini
+        wybranyStatek = My.Resources.statek2_mini
+        wybranyStatek2 = My.Resources.statek2_mini
         DoubleBufferPanel2.BackColor = Color.FromArgb(128, 255, 128)
         If DoubleBufferPanel3.BackColor <> Color.Red Then
             DoubleBufferPanel3.BackColor = Color.Transparent
@@ -482,8 +482,8 @@ Public Class Form2
     Private Sub DoubleBufferPanel3_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel3.MouseClick
         pozycjaStatku = 0
         statekFocus = 2
-        test = My.Resources.Statek1_min
-        test2 = My.Resources.Statek1_min
+        wybranyStatek = My.Resources.Statek1_min
+        wybranyStatek2 = My.Resources.Statek1_min
 
         If DoubleBufferPanel2.BackColor <> Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
@@ -500,8 +500,8 @@ Public Class Form2
     Private Sub DoubleBufferPanel4_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel4.MouseClick
         pozycjaStatku = 0
         statekFocus = 1
-        test = My.Resources.statek3_mini
-        test2 = My.Resources.statek3_mini
+        wybranyStatek = My.Resources.statek3_mini
+        wybranyStatek2 = My.Resources.statek3_mini
 
         If DoubleBufferPanel2.BackColor <> Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
@@ -519,8 +519,8 @@ Public Class Form2
     Private Sub DoubleBufferPanel5_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel5.MouseClick
         pozycjaStatku = 0
         statekFocus = 0
-        test = My.Resources.statek4_mini
-        test2 = My.Resources.statek4_mini
+        wybranyStatek = My.Resources.statek4_mini
+        wybranyStatek2 = My.Resources.statek4_mini
 
         If DoubleBufferPanel2.BackColor <> Color.Red Then
             DoubleBufferPanel2.BackColor = Color.Transparent
@@ -1032,7 +1032,7 @@ Public Class Form2
                     If rects(x, y).Location.X - 2 <= m.X And rects(x, y).Location.X + rects(x, y).Width + 2 >= m.X Then
                         If rects(x, y).Location.Y - 2 <= m.Y And rects(x, y).Location.Y + rects(x, y).Height + 2 >= m.Y Then
                             If isShipPart(x, y) = False Then
-                                Dim tmpt As Bitmap = New Bitmap(test)
+                                Dim tmpt As Bitmap = New Bitmap(wybranyStatek)
                                 Dim czymamycos As Boolean = sprawdezczymozna(x, y)
                                 If czymamycos = False Then
                                     allowleftclick = True

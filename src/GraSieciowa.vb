@@ -96,8 +96,8 @@ Public Class GraSieciowa
     Dim publicznyjedensocked As Socket
 
     'Funkcja odpowiedzialna za obsługę połączeń z klientami
-    Private Sub ReceiveBackground(test As Socket)
-        With test
+    Private Sub ReceiveBackground(klient As Socket)
+        With klient
             .ReceiveTimeout = 500
         End With
         'Proste implementacje nieblokujące dla pojedyńczych klientów
@@ -105,17 +105,17 @@ Public Class GraSieciowa
         Dim recBuff(maxBuffSize - 1) As Byte
         Dim recBytes As Integer = 0
         Try
-            recBytes = test.Receive _
+            recBytes = klient.Receive _
                 (recBuff, 0, maxBuffSize, SocketFlags.None)
         Catch ex As Exception
-            If test.Connected Then
-                test.Close()
+            If klient.Connected Then
+                klient.Close()
             End If
             Exit Sub
         End Try
-        If recBytes < 1 OrElse Not test.Connected Then
-            If test.Connected Then
-                test.Close()
+        If recBytes < 1 OrElse Not klient.Connected Then
+            If klient.Connected Then
+                klient.Close()
             End If
             Exit Sub
         End If
@@ -130,14 +130,14 @@ Public Class GraSieciowa
 
         Try
             'odsylamy 
-            test.Send(msgx)
+            klient.Send(msgx)
             Dim wysDaneWysyl As New SentOrReceivedData
             wysDaneWysyl.ActualBytes = msgx
-            test.Close()
+            klient.Close()
 
         Catch ex As Exception
             'Not important 
-            If test.Connected Then test.Close()
+            If klient.Connected Then klient.Close()
         End Try
 
     End Sub
@@ -662,7 +662,7 @@ Public Class GraSieciowa
 
                         If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                             If isShipPart(i, j) = False Then
-                                Dim kolorSSD As Bitmap = New Bitmap(test)
+                                Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
                                 Dim stage As Boolean = sprawdezczymozna(i, j)
                                 If stage = False Then
                                     allowleftclick = True
@@ -732,13 +732,13 @@ Public Class GraSieciowa
                         statekFocus += 1
                     End If
                     If statekFocus = 3 Then
-                        test = My.Resources.statek2_mini
+                        wybranyStatek = My.Resources.statek2_mini
                     ElseIf statekFocus = 2 Then
-                        test = My.Resources.Statek1_min
+                        wybranyStatek = My.Resources.Statek1_min
                     ElseIf statekFocus = 1 Then
-                        test = My.Resources.statek3_mini
+                        wybranyStatek = My.Resources.statek3_mini
                     ElseIf statekFocus = 0 Then
-                        test = My.Resources.statek4_mini
+                        wybranyStatek = My.Resources.statek4_mini
                     End If
                     Dim bitxx As Bitmap = New Bitmap(bitglowna)
                     Dim gX As Graphics = Graphics.FromImage(bitxx)
@@ -751,7 +751,7 @@ Public Class GraSieciowa
 
                             If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                                 If isShipPart(i, j) = False Then
-                                    Dim kolorSSD As Bitmap = New Bitmap(test)
+                                    Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
                                     Dim stage As Boolean = sprawdezczymozna(i, j)
                                     If stage = False Then
                                         allowleftclick = True
@@ -821,8 +821,8 @@ Public Class GraSieciowa
 
                                 If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                                     If isShipPart(i, j) = False Then
-                                        Dim kolorSSD As Bitmap = New Bitmap(test)
-                                        Dim kolorSSD2 As Bitmap = New Bitmap(test)
+                                        Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
+                                        Dim kolorSSD2 As Bitmap = New Bitmap(wybranyStatek)
                                         If pozycjaStatku = 0 Then
 
                                         ElseIf pozycjaStatku = 1 Then
@@ -995,8 +995,8 @@ Public Class GraSieciowa
     Private Sub DoubleBufferPanel2_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel2.MouseClick
         pozycjaStatku = 0
         statekFocus = 3
-        test = My.Resources.statek2_mini
-        test2 = My.Resources.statek2_mini
+        wybranyStatek = My.Resources.statek2_mini
+        wybranyStatek2 = My.Resources.statek2_mini
         Me.DoubleBufferPanel2.BackColor = Color.FromArgb(128, 255, 128)
         If DoubleBufferPanel3.BackColor = Color.Red Then
 
@@ -1018,8 +1018,8 @@ Public Class GraSieciowa
     Private Sub DoubleBufferPanel3_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel3.MouseClick
         pozycjaStatku = 0
         statekFocus = 2
-        test = My.Resources.Statek1_min
-        test2 = My.Resources.Statek1_min
+        wybranyStatek = My.Resources.Statek1_min
+        wybranyStatek2 = My.Resources.Statek1_min
 
         If DoubleBufferPanel2.BackColor = Color.Red Then
         Else
@@ -1043,8 +1043,8 @@ Public Class GraSieciowa
     Private Sub DoubleBufferPanel4_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel4.MouseClick
         pozycjaStatku = 0
         statekFocus = 1
-        test = My.Resources.statek3_mini
-        test2 = My.Resources.statek3_mini
+        wybranyStatek = My.Resources.statek3_mini
+        wybranyStatek2 = My.Resources.statek3_mini
 
         If DoubleBufferPanel2.BackColor = Color.Red Then
         Else
@@ -1068,8 +1068,8 @@ Public Class GraSieciowa
     Private Sub DoubleBufferPanel5_MouseClick(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel5.MouseClick
         pozycjaStatku = 0
         statekFocus = 0
-        test = My.Resources.statek4_mini
-        test2 = My.Resources.statek4_mini
+        wybranyStatek = My.Resources.statek4_mini
+        wybranyStatek2 = My.Resources.statek4_mini
 
 
         If DoubleBufferPanel2.BackColor = Color.Red Then
@@ -1628,7 +1628,7 @@ Public Class GraSieciowa
                     For i As Integer = 0 To 9 Step 1
                         If rects(i, j).Location.X - 2 <= m.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= m.X And rects(i, j).Location.Y - 2 <= m.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= m.Y Then
                             If isShipPart(i, j) = False Then
-                                Dim kolorSSD As Bitmap = New Bitmap(test)
+                                Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
                                 Dim stage As Boolean = sprawdezczymozna(i, j)
                                 If stage = False Then
                                     allowleftclick = True
@@ -1743,7 +1743,7 @@ Public Class GraSieciowa
         gg.Dispose()
         Refresh()
     End Sub
-    Dim test As Image = My.Resources.statek4_mini
+    Dim wybranyStatek As Image = My.Resources.statek4_mini
     Dim allowleftclick As Boolean = True
     Dim graZaczeta As Boolean = False
 
@@ -1800,7 +1800,7 @@ Public Class GraSieciowa
         g.Dispose()
         Refresh()
     End Sub
-    Dim test2 As Image = My.Resources.statek4_mini
+    Dim wybranyStatek2 As Image = My.Resources.statek4_mini
     Dim allowleftclick2 As Boolean = True
     Public rects2(,) As Rectangle
     Dim rectsgranicy2(,) As Boolean
