@@ -184,8 +184,8 @@ Public Class GraSieciowa
 
         actualBytes = wysDane.ActualBytes
         'Konwertujemy bajty na znaki 
-        ReDim cc(ascii.GetCharCount(actualBytes, 0, actualBytes.Length) - 1)
-        ascii.GetChars(actualBytes, 0, actualBytes.Length, cc, 0)
+        ReDim cc(kodowanie.GetCharCount(actualBytes, 0, actualBytes.Length) - 1)
+        kodowanie.GetChars(actualBytes, 0, actualBytes.Length, cc, 0)
 
         'Tworzymy wiadomosc 
         Answer = New String(cc)
@@ -532,7 +532,7 @@ Public Class GraSieciowa
             End Try
             If Not s.Connected Then Exit Sub
             s.SendTimeout = timeout
-            s.Send(unicode.GetBytes(msg))
+            s.Send(kodowanie.GetBytes(msg))
             s.ReceiveTimeout = timeout
         End Using
     End Sub
@@ -577,8 +577,7 @@ Public Class GraSieciowa
     Dim imiegracz2 As String = "Gracz 2"
     Dim listapcboxow1 As List(Of String) = New List(Of String)
     Dim gSocket As Socket = Nothing
-    Dim ascii As System.Text.Encoding = System.Text.Encoding.Default
-    Dim unicode As System.Text.Encoding = System.Text.Encoding.Default
+    Dim kodowanie As System.Text.Encoding = System.Text.Encoding.Default
 
 #End Region
 
@@ -589,14 +588,14 @@ Public Class GraSieciowa
 
         If serwerczynie = False Then
 
-            Dim odpHost2 As Byte() = ConnectSendReceive(unicode.GetBytes("9991#"), adresIpKlienta, gport)
+            Dim odpHost2 As Byte() = ConnectSendReceive(kodowanie.GetBytes("9991#"), adresIpKlienta, gport)
             While odpHost2 Is Nothing OrElse odpHost2.Length <= 0
                 'Gracz ponawia próbę albo rezygnuje i wraca do menu
                 If MessageBox.Show("Nastąpił problem z połączeniem.....", "", MessageBoxButtons.RetryCancel) = DialogResult.Cancel Then
                     Close()
                     Exit Sub
                 End If
-                odpHost2 = ConnectSendReceive(unicode.GetBytes("9991#"), adresIpKlienta, gport)
+                odpHost2 = ConnectSendReceive(kodowanie.GetBytes("9991#"), adresIpKlienta, gport)
             End While
 
         End If
