@@ -146,7 +146,7 @@ Public Class Form2
     ''' <summary>
     ''' Both boards are built before the form is shown, and each picks its own random background.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         initRectangles()
         initRectangles2()
     End Sub
@@ -991,7 +991,7 @@ Public Class Form2
     End Function
 
 
-    Private Sub Form1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
+    Private Sub Form2_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         'PRZYCISKI BEDA DO ROZPOCZECIA GRY !!!
         If graZaczeta = False Then
             ''ZMIANA STATKÓW NA POGLAD NA PODSTAWIE SCROLLOWANIA 'MOUSE WHEEL
@@ -1836,7 +1836,7 @@ Public Class Form2
     ''' <summary>
     ''' Closing this window brings menuForm back.
     ''' </summary>
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         menuForm.Show()
     End Sub
 

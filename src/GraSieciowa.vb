@@ -581,7 +581,7 @@ Public Class GraSieciowa
 
 #End Region
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GraSieciowa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         initRectangles()
         initRectangles2()
         startserver()
@@ -1584,7 +1584,7 @@ Public Class GraSieciowa
         End If
 
     End Function
-    Private Sub Form1_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
+    Private Sub GraSieciowa_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If koniecgry = False Then
 
             If graZaczeta = False Then

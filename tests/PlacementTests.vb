@@ -8,7 +8,7 @@ Public Class PlacementTests
     ''' <summary>Turns the wheel with the mouse at p on the board, as Mono delivers it.</summary>
     Private Shared Sub Kolko(f As Form, plansza As Control, p As Point, delta As Integer)
         Cursor.Position = plansza.PointToScreen(p)
-        Klik(f, "Form1_MouseWheel", MouseButtons.None, p.X, p.Y, delta)
+        Klik(f, f.Name & "_MouseWheel", MouseButtons.None, p.X, p.Y, delta)
     End Sub
 
     ''' <summary>
