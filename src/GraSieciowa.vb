@@ -1876,12 +1876,12 @@ Public Class GraSieciowa
     Dim zderzenie As Boolean = False
     Dim ktozaczyna As Boolean = True
     Private Sub generujstatkiGracza1()
-        Dim bitwedycji As Bitmap = New Bitmap(DoubleBufferPanel7.Width, DoubleBufferPanel7.Height)
-        Dim gx12 As Graphics = Graphics.FromImage(bitwedycji)
+        Dim bitmapaPaska As Bitmap = New Bitmap(DoubleBufferPanel7.Width, DoubleBufferPanel7.Height)
+        Dim grafikaPaska As Graphics = Graphics.FromImage(bitmapaPaska)
         Dim LastButtomTwoPosition As Integer = 0
         Dim LastButtomThreePosition As Integer = 0
         Dim LastButtomFourPosition As Integer = 0
-        Dim zestawInnego As Integer = 0
+        Dim ileStatkow As Integer = 0
         For i As Integer = 1 To kolekcjaStatkow.Count Step 1
 
             Dim jesttrafiony_lub_nie As Boolean = False
@@ -1893,61 +1893,61 @@ Public Class GraSieciowa
             Next
             If jesttrafiony_lub_nie = True Then
                 If kolekcjaStatkow.Item(i).statekFocus = 0 Then
-                    zestawInnego += 1
+                    ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek4_mini
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gx12.DrawImage(gragrafik, 5, CInt((bitwedycji.Height) / 2) - gragrafik.Height)
+                    grafikaPaska.DrawImage(gragrafik, 5, CInt((bitmapaPaska.Height) / 2) - gragrafik.Height)
                 ElseIf kolekcjaStatkow.Item(i).statekFocus = 1 Then
-                    zestawInnego += 1
+                    ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek3_mini
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gx12.DrawImage(gragrafik, 5 + LastButtomThreePosition * (gragrafik.Width + 5), 2)
+                    grafikaPaska.DrawImage(gragrafik, 5 + LastButtomThreePosition * (gragrafik.Width + 5), 2)
                     LastButtomThreePosition += 1
                 ElseIf kolekcjaStatkow.Item(i).statekFocus = 2 Then
-                    zestawInnego += 1
+                    ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.Statek1_min
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gx12.DrawImage(gragrafik, bitwedycji.Width - gragrafik.Width - LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
+                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
                     LastButtomTwoPosition += 1
                 ElseIf kolekcjaStatkow.Item(i).statekFocus = 3 Then
-                    zestawInnego += 1
+                    ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek2_mini
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gx12.DrawImage(gragrafik, bitwedycji.Width - gragrafik.Width - LastButtomFourPosition * gragrafik.Width, CInt((bitwedycji.Height) / 2))
+                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - LastButtomFourPosition * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
                     LastButtomFourPosition += 1
                 End If
             End If
         Next
-        DoubleBufferPanel7.BackgroundImage = bitwedycji
-        gx12.Dispose()
+        DoubleBufferPanel7.BackgroundImage = bitmapaPaska
+        grafikaPaska.Dispose()
 
-        If zestawInnego = 0 Then
+        If ileStatkow = 0 Then
             koniecgry = True
             Timer7.Start()
-            Dim bitglownavalue As Bitmap = New Bitmap(bitglownaGry)
-            Dim bitglownavalue1 As Graphics = Graphics.FromImage(bitglownavalue)
-            Dim bitglownavalue1a21 As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
+            Dim bitmapa As Bitmap = New Bitmap(bitglownaGry)
+            Dim grafika As Graphics = Graphics.FromImage(bitmapa)
+            Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
             For j As Integer = 0 To 9 Step 1
                 For i As Integer = 0 To 9 Step 1
 
 
                     If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isShipPart(i, j) = False Then
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects(i, j))
                     End If
 
                     If trafione.Contains(rects(i, j)) Then
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects(i, j))
                     End If
                     If listapudlo.Contains(rects(i, j)) Then
 
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects(i, j))
                     End If
                 Next
             Next
 
-            DoubleBufferPanel1.BackgroundImage = bitglownavalue
+            DoubleBufferPanel1.BackgroundImage = bitmapa
             My.Computer.Audio.Play(My.Resources.Game_Start, AudioPlayMode.Background)
-            bitglownavalue1.Dispose()
+            grafika.Dispose()
         Else
 
         End If
@@ -1955,69 +1955,69 @@ Public Class GraSieciowa
 
     End Sub
     Private Sub generujstatkiGracza2()
-        Dim bitwedycji As Bitmap = New Bitmap(DoubleBufferPanel8.Width, DoubleBufferPanel8.Height)
-        Dim gx12 As Graphics = Graphics.FromImage(bitwedycji)
+        Dim bitmapaPaska As Bitmap = New Bitmap(DoubleBufferPanel8.Width, DoubleBufferPanel8.Height)
+        Dim grafikaPaska As Graphics = Graphics.FromImage(bitmapaPaska)
         Dim LastButtomTwoPosition As Integer = 0
         Dim LastButtomThreePosition As Integer = 0
         Dim LastButtomFourPosition As Integer = 0
-        Dim zestawInnego As Integer = 0
+        Dim ileStatkow As Integer = 0
         For i As Integer = 1 To kolekcjaStatkow2.Count Step 1
             If kolekcjaStatkow2.Item(i).statekFocus = 0 Then
-                zestawInnego += 1
+                ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.statek4_mini
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                gx12.DrawImage(gragrafik, bitwedycji.Width - gragrafik.Width - 5, CInt((bitwedycji.Height) / 2) - gragrafik.Height)
+                grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - 5, CInt((bitmapaPaska.Height) / 2) - gragrafik.Height)
             ElseIf kolekcjaStatkow2.Item(i).statekFocus = 1 Then
-                zestawInnego += 1
+                ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.statek3_mini
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                gx12.DrawImage(gragrafik, bitwedycji.Width - gragrafik.Width - 5 - LastButtomThreePosition * (gragrafik.Width + 5), 2)
+                grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - 5 - LastButtomThreePosition * (gragrafik.Width + 5), 2)
                 LastButtomThreePosition += 1
             ElseIf kolekcjaStatkow2.Item(i).statekFocus = 2 Then
-                zestawInnego += 1
+                ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.Statek1_min
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                gx12.DrawImage(gragrafik, LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
+                grafikaPaska.DrawImage(gragrafik, LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
                 LastButtomTwoPosition += 1
             ElseIf kolekcjaStatkow2.Item(i).statekFocus = 3 Then
-                zestawInnego += 1
+                ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.statek2_mini
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                gx12.DrawImage(gragrafik, LastButtomFourPosition * gragrafik.Width, CInt((bitwedycji.Height) / 2))
+                grafikaPaska.DrawImage(gragrafik, LastButtomFourPosition * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
                 LastButtomFourPosition += 1
             End If
         Next
-        DoubleBufferPanel8.BackgroundImage = bitwedycji
-        gx12.Dispose()
+        DoubleBufferPanel8.BackgroundImage = bitmapaPaska
+        grafikaPaska.Dispose()
 
-        If zestawInnego = 0 Then
+        If ileStatkow = 0 Then
             koniecgry = True
             generujstatkiGracza1()
             Timer6.Start()
-            Dim bitglownavalue As Bitmap = New Bitmap(czystabitmapa2)
-            Dim bitglownavalue1 As Graphics = Graphics.FromImage(bitglownavalue)
-            Dim bitglownavalue1a21 As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
+            Dim bitmapa As Bitmap = New Bitmap(czystabitmapa2)
+            Dim grafika As Graphics = Graphics.FromImage(bitmapa)
+            Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
             For j As Integer = 0 To 9 Step 1
                 For i As Integer = 0 To 9 Step 1
 
 
                     If listapudlo2.Contains(rects2(i, j)) = False And trafione2.Contains(rects2(i, j)) = False Then
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects2(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects2(i, j))
                     End If
 
                     If trafione2.Contains(rects2(i, j)) Then
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects2(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects2(i, j))
                     End If
                     If listapudlo2.Contains(rects2(i, j)) Then
 
-                        bitglownavalue1.FillRectangle(bitglownavalue1a21, rects2(i, j))
+                        grafika.FillRectangle(pedzelCzerwony, rects2(i, j))
                     End If
                 Next
             Next
 
-            DoubleBufferPanel6.BackgroundImage = bitglownavalue
+            DoubleBufferPanel6.BackgroundImage = bitmapa
             My.Computer.Audio.Play(My.Resources.Game_Start, AudioPlayMode.Background)
-            bitglownavalue1.Dispose()
+            grafika.Dispose()
         Else
 
         End If
@@ -2031,35 +2031,35 @@ Public Class GraSieciowa
 
         DoubleBufferPanel1.Enabled = False
         DoubleBufferPanel6.Enabled = True
-        Dim bitglownavalue As Bitmap = New Bitmap(DoubleBufferPanel1.BackgroundImage)
-        Dim bitglownavalue1 As Graphics = Graphics.FromImage(bitglownavalue)
-        Dim bitglownavalue1a2 As Image = My.Resources.gracz1
-        bitglownavalue1.DrawImage(bitglownavalue1a2, 4, 4)
-        DoubleBufferPanel1.BackgroundImage = bitglownavalue
+        Dim bitmapa As Bitmap = New Bitmap(DoubleBufferPanel1.BackgroundImage)
+        Dim grafika As Graphics = Graphics.FromImage(bitmapa)
+        Dim obrazekGracza As Image = My.Resources.gracz1
+        grafika.DrawImage(obrazekGracza, 4, 4)
+        DoubleBufferPanel1.BackgroundImage = bitmapa
         DoubleBufferPanel1.Enabled = False
         DoubleBufferPanel6.Enabled = True
-        Dim bitglownavalue11 As Bitmap = New Bitmap(czystabitmapa2)
-        Dim bitglownavalue111 As Graphics = Graphics.FromImage(bitglownavalue11)
+        Dim bitmapa2 As Bitmap = New Bitmap(czystabitmapa2)
+        Dim grafika2 As Graphics = Graphics.FromImage(bitmapa2)
 
-        Dim bitglownavalue1af21 As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 255, 255))
-        Dim bitglownavalue1af21x As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
+        Dim pedzelBialy As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 255, 255))
+        Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
 
 
         For j As Integer = 0 To 9 Step 1
             For i As Integer = 0 To 9 Step 1
 
                 If listapudlo2.Contains(rects2(i, j)) = False And trafione2.Contains(rects2(i, j)) = False Then
-                    bitglownavalue111.FillRectangle(bitglownavalue1af21, rects2(i, j))
+                    grafika2.FillRectangle(pedzelBialy, rects2(i, j))
                 End If
                 If trafione2.Contains(rects2(i, j)) Then
-                    bitglownavalue111.FillRectangle(bitglownavalue1af21x, rects2(i, j))
+                    grafika2.FillRectangle(pedzelCzerwony, rects2(i, j))
                 End If
 
             Next
         Next
-        DoubleBufferPanel6.BackgroundImage = bitglownavalue11
-        bitglownavalue111.Dispose()
-        bitglownavalue1.Dispose()
+        DoubleBufferPanel6.BackgroundImage = bitmapa2
+        grafika2.Dispose()
+        grafika.Dispose()
         Refresh()
         Cursor = Cursors.Arrow
     End Sub
@@ -2067,19 +2067,19 @@ Public Class GraSieciowa
     Private Sub Gracz2Strzela()
         DoubleBufferPanel6.Enabled = False
         DoubleBufferPanel1.Enabled = True
-        Dim bitglownavalue As Bitmap = New Bitmap(DoubleBufferPanel6.BackgroundImage)
-        Dim bitglownavalue1 As Graphics = Graphics.FromImage(bitglownavalue)
-        Dim bitglownavalue1a2 As Image = My.Resources.gracz2
-        bitglownavalue1.DrawImage(bitglownavalue1a2, 4, 4)
+        Dim bitmapa As Bitmap = New Bitmap(DoubleBufferPanel6.BackgroundImage)
+        Dim grafika As Graphics = Graphics.FromImage(bitmapa)
+        Dim obrazekGracza As Image = My.Resources.gracz2
+        grafika.DrawImage(obrazekGracza, 4, 4)
 
-        DoubleBufferPanel6.BackgroundImage = bitglownavalue
+        DoubleBufferPanel6.BackgroundImage = bitmapa
 
 
-        Dim bitglownavalue11 As Bitmap = New Bitmap(bitglownaGry)
-        Dim bitglownavalue111 As Graphics = Graphics.FromImage(bitglownavalue11)
+        Dim bitmapa2 As Bitmap = New Bitmap(bitglownaGry)
+        Dim grafika2 As Graphics = Graphics.FromImage(bitmapa2)
 
-        Dim bitglownavalue1af21 As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 255, 255))
-        Dim bitglownavalue1af21x As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
+        Dim pedzelBialy As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 255, 255))
+        Dim pedzelCzerwony As SolidBrush = New SolidBrush(Color.FromArgb(60, 255, 0, 0))
 
 
         For j As Integer = 0 To 9 Step 1
@@ -2087,18 +2087,18 @@ Public Class GraSieciowa
 
 
                 If listapudlo.Contains(rects(i, j)) = False And trafione.Contains(rects(i, j)) = False And isShipPart(i, j) = False Then
-                    bitglownavalue111.FillRectangle(bitglownavalue1af21, rects(i, j))
+                    grafika2.FillRectangle(pedzelBialy, rects(i, j))
                 End If
 
                 If trafione.Contains(rects(i, j)) Then
-                    bitglownavalue111.FillRectangle(bitglownavalue1af21x, rects(i, j))
+                    grafika2.FillRectangle(pedzelCzerwony, rects(i, j))
                 End If
 
             Next
         Next
-        DoubleBufferPanel1.BackgroundImage = bitglownavalue11
-        bitglownavalue111.Dispose()
-        bitglownavalue1.Dispose()
+        DoubleBufferPanel1.BackgroundImage = bitmapa2
+        grafika2.Dispose()
+        grafika.Dispose()
         Refresh()
         Cursor = Cursors.Arrow
     End Sub
