@@ -650,8 +650,8 @@ Public Class GraSieciowa
         If koniecgry = False Then
 
             If graZaczeta = False Then
-                Dim bitxx As Bitmap = New Bitmap(bitglowna)
-                Dim gX As Graphics = Graphics.FromImage(bitxx)
+                Dim bitmapa As Bitmap = New Bitmap(bitglowna)
+                Dim grafika As Graphics = Graphics.FromImage(bitmapa)
                 Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                 Dim czy_potwierdzona_wedycja As Boolean = False
@@ -661,42 +661,42 @@ Public Class GraSieciowa
 
                         If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                             If isShipPart(i, j) = False Then
-                                Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
-                                Dim stage As Boolean = sprawdezczymozna(i, j)
-                                If stage = False Then
+                                Dim obrazek As Bitmap = New Bitmap(wybranyStatek)
+                                Dim czymozna As Boolean = sprawdezczymozna(i, j)
+                                If czymozna = False Then
                                     allowleftclick = True
-                                    For x As Integer = 0 To kolorSSD.Width - 1
-                                        For y As Integer = 0 To kolorSSD.Height - 1
-                                            Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                            If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                kolorSSD.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
+                                    For x As Integer = 0 To obrazek.Width - 1
+                                        For y As Integer = 0 To obrazek.Height - 1
+                                            Dim kolor As Color = obrazek.GetPixel(x, y)
+                                            If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                obrazek.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
                                             End If
                                         Next
                                     Next
                                 Else
                                     allowleftclick = False
-                                    For x As Integer = 0 To kolorSSD.Width - 1
-                                        For y As Integer = 0 To kolorSSD.Height - 1
-                                            Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                            If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                kolorSSD.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
+                                    For x As Integer = 0 To obrazek.Width - 1
+                                        For y As Integer = 0 To obrazek.Height - 1
+                                            Dim kolor As Color = obrazek.GetPixel(x, y)
+                                            If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                obrazek.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
                                             End If
                                         Next
                                     Next
                                 End If
                                 If pozycjaStatku = 1 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate270FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate270FlipX)
 
                                 ElseIf pozycjaStatku = 2 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate180FlipX)
 
                                 ElseIf pozycjaStatku = 3 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate90FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate90FlipX)
 
                                 End If
 
-                                gX.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
-                                kolorSSD.Dispose()
+                                grafika.DrawImage(obrazek, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                obrazek.Dispose()
 
                                 czy_potwierdzona_wedycja = True
                             End If
@@ -714,8 +714,8 @@ Public Class GraSieciowa
                     jestemwedycji = False
                 End If
                 If DoubleBufferPanel1.BackgroundImage IsNot bitglowna Then DoubleBufferPanel1.BackgroundImage.Dispose()
-                DoubleBufferPanel1.BackgroundImage = bitxx
-                gX.Dispose()
+                DoubleBufferPanel1.BackgroundImage = bitmapa
+                grafika.Dispose()
                 Refresh()
             End If
         End If
@@ -739,8 +739,8 @@ Public Class GraSieciowa
                     ElseIf statekFocus = 0 Then
                         wybranyStatek = My.Resources.statek4_mini
                     End If
-                    Dim bitxx As Bitmap = New Bitmap(bitglowna)
-                    Dim gX As Graphics = Graphics.FromImage(bitxx)
+                    Dim bitmapa As Bitmap = New Bitmap(bitglowna)
+                    Dim grafika As Graphics = Graphics.FromImage(bitmapa)
                     Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                     Dim czy_potwierdzona_wedycja As Boolean = False
@@ -750,41 +750,41 @@ Public Class GraSieciowa
 
                             If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                                 If isShipPart(i, j) = False Then
-                                    Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
-                                    Dim stage As Boolean = sprawdezczymozna(i, j)
-                                    If stage = False Then
+                                    Dim obrazek As Bitmap = New Bitmap(wybranyStatek)
+                                    Dim czymozna As Boolean = sprawdezczymozna(i, j)
+                                    If czymozna = False Then
                                         allowleftclick = True
-                                        For x As Integer = 0 To kolorSSD.Width - 1
-                                            For y As Integer = 0 To kolorSSD.Height - 1
-                                                Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                                If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                    kolorSSD.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
+                                        For x As Integer = 0 To obrazek.Width - 1
+                                            For y As Integer = 0 To obrazek.Height - 1
+                                                Dim kolor As Color = obrazek.GetPixel(x, y)
+                                                If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                    obrazek.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
                                                 End If
                                             Next
                                         Next
                                     Else
                                         allowleftclick = False
-                                        For x As Integer = 0 To kolorSSD.Width - 1
-                                            For y As Integer = 0 To kolorSSD.Height - 1
-                                                Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                                If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                    kolorSSD.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
+                                        For x As Integer = 0 To obrazek.Width - 1
+                                            For y As Integer = 0 To obrazek.Height - 1
+                                                Dim kolor As Color = obrazek.GetPixel(x, y)
+                                                If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                    obrazek.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
                                                 End If
                                             Next
                                         Next
                                     End If
                                     If pozycjaStatku = 1 Then
-                                        kolorSSD.RotateFlip(RotateFlipType.Rotate270FlipX)
+                                        obrazek.RotateFlip(RotateFlipType.Rotate270FlipX)
 
                                     ElseIf pozycjaStatku = 2 Then
-                                        kolorSSD.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                        obrazek.RotateFlip(RotateFlipType.Rotate180FlipX)
 
                                     ElseIf pozycjaStatku = 3 Then
-                                        kolorSSD.RotateFlip(RotateFlipType.Rotate90FlipX)
+                                        obrazek.RotateFlip(RotateFlipType.Rotate90FlipX)
 
                                     End If
 
-                                    gX.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                    grafika.DrawImage(obrazek, rects(i, j).Location.X, rects(i, j).Location.Y)
 
                                     czy_potwierdzona_wedycja = True
                                 End If
@@ -801,16 +801,16 @@ Public Class GraSieciowa
                         Cursor = Cursors.Arrow
                         jestemwedycji = False
                     End If
-                    DoubleBufferPanel1.BackgroundImage = bitxx
-                    gX.Dispose()
+                    DoubleBufferPanel1.BackgroundImage = bitmapa
+                    grafika.Dispose()
                     Refresh()
                 ElseIf e.Button = MouseButtons.Left Then
                     If allowleftclick = True Then
 
-                        Dim bitxx As Bitmap = New Bitmap(bitglowna)
-                        Dim bitxx2 As Bitmap = New Bitmap(bitglownaGry)
-                        Dim gX As Graphics = Graphics.FromImage(bitxx)
-                        Dim gX2 As Graphics = Graphics.FromImage(bitxx2)
+                        Dim bitmapa As Bitmap = New Bitmap(bitglowna)
+                        Dim bitmapa2 As Bitmap = New Bitmap(bitglownaGry)
+                        Dim grafika As Graphics = Graphics.FromImage(bitmapa)
+                        Dim grafika2 As Graphics = Graphics.FromImage(bitmapa2)
                         Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                         Dim czy_potwierdzona_wedycja As Boolean = False
@@ -820,18 +820,18 @@ Public Class GraSieciowa
 
                                 If rects(i, j).Location.X - 2 <= e.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= e.X And rects(i, j).Location.Y - 2 <= e.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= e.Y Then
                                     If isShipPart(i, j) = False Then
-                                        Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
-                                        Dim kolorSSD2 As Bitmap = New Bitmap(wybranyStatek)
+                                        Dim obrazek As Bitmap = New Bitmap(wybranyStatek)
+                                        Dim obrazek2 As Bitmap = New Bitmap(wybranyStatek)
                                         If pozycjaStatku = 0 Then
 
                                         ElseIf pozycjaStatku = 1 Then
-                                            kolorSSD.RotateFlip(RotateFlipType.Rotate270FlipX)
+                                            obrazek.RotateFlip(RotateFlipType.Rotate270FlipX)
 
                                         ElseIf pozycjaStatku = 2 Then
-                                            kolorSSD.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                            obrazek.RotateFlip(RotateFlipType.Rotate180FlipX)
 
                                         ElseIf pozycjaStatku = 3 Then
-                                            kolorSSD.RotateFlip(RotateFlipType.Rotate90FlipX)
+                                            obrazek.RotateFlip(RotateFlipType.Rotate90FlipX)
 
                                         End If
                                         blokujPanele(i, j)
@@ -839,27 +839,27 @@ Public Class GraSieciowa
 
                                             Dim struktura As warship
                                             struktura.statekFocus = 0
-                                            Dim testowa As List(Of Rectangle) = New List(Of Rectangle)
-                                            testowa.Add(rects(i, j))
+                                            Dim polaStatku As List(Of Rectangle) = New List(Of Rectangle)
+                                            polaStatku.Add(rects(i, j))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
-                                                testowa.Add(rects(i, j + 1))
-                                                testowa.Add(rects(i, j + 2))
-                                                testowa.Add(rects(i, j + 3))
+                                                polaStatku.Add(rects(i, j + 1))
+                                                polaStatku.Add(rects(i, j + 2))
+                                                polaStatku.Add(rects(i, j + 3))
                                             Else
-                                                testowa.Add(rects(i + 1, j))
-                                                testowa.Add(rects(i + 2, j))
-                                                testowa.Add(rects(i + 3, j))
+                                                polaStatku.Add(rects(i + 1, j))
+                                                polaStatku.Add(rects(i + 2, j))
+                                                polaStatku.Add(rects(i + 3, j))
                                             End If
-                                            struktura.rect = testowa
-                                            struktura.mojObrazek = kolorSSD
+                                            struktura.rect = polaStatku
+                                            struktura.mojObrazek = obrazek
                                             struktura.rotacja = pozycjaStatku
                                             kolekcjaStatkow.Add(struktura)
 
                                             Dim struktura2 As warship2
                                             struktura2.statekFocus = 0
-                                            Dim testowa2 As List(Of Rectangle) = New List(Of Rectangle)
-                                            struktura2.rect = testowa2
-                                            struktura2.mojObrazek = kolorSSD2
+                                            Dim polaStatku2 As List(Of Rectangle) = New List(Of Rectangle)
+                                            struktura2.rect = polaStatku2
+                                            struktura2.mojObrazek = obrazek2
 
                                             kolekcjaStatkow2.Add(struktura2)
 
@@ -871,27 +871,27 @@ Public Class GraSieciowa
 
                                             Dim struktura As warship
                                             struktura.statekFocus = 1
-                                            Dim testowa As List(Of Rectangle) = New List(Of Rectangle)
-                                            testowa.Add(rects(i, j))
+                                            Dim polaStatku As List(Of Rectangle) = New List(Of Rectangle)
+                                            polaStatku.Add(rects(i, j))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
 
-                                                testowa.Add(rects(i, j + 1))
-                                                testowa.Add(rects(i, j + 2))
+                                                polaStatku.Add(rects(i, j + 1))
+                                                polaStatku.Add(rects(i, j + 2))
                                             Else
 
-                                                testowa.Add(rects(i + 1, j))
-                                                testowa.Add(rects(i + 2, j))
+                                                polaStatku.Add(rects(i + 1, j))
+                                                polaStatku.Add(rects(i + 2, j))
                                             End If
-                                            struktura.rect = testowa
-                                            struktura.mojObrazek = kolorSSD
+                                            struktura.rect = polaStatku
+                                            struktura.mojObrazek = obrazek
                                             struktura.rotacja = pozycjaStatku
                                             kolekcjaStatkow.Add(struktura)
 
                                             Dim struktura2 As warship2
                                             struktura2.statekFocus = 1
-                                            Dim testowa2 As List(Of Rectangle) = New List(Of Rectangle)
-                                            struktura2.rect = testowa2
-                                            struktura2.mojObrazek = kolorSSD2
+                                            Dim polaStatku2 As List(Of Rectangle) = New List(Of Rectangle)
+                                            struktura2.rect = polaStatku2
+                                            struktura2.mojObrazek = obrazek2
                                             kolekcjaStatkow2.Add(struktura2)
 
 
@@ -900,19 +900,19 @@ Public Class GraSieciowa
 
                                             Dim struktura As warship
                                             struktura.statekFocus = 2
-                                            Dim testowa As List(Of Rectangle) = New List(Of Rectangle)
-                                            testowa.Add(rects(i, j))
+                                            Dim polaStatku As List(Of Rectangle) = New List(Of Rectangle)
+                                            polaStatku.Add(rects(i, j))
 
-                                            struktura.rect = testowa
-                                            struktura.mojObrazek = kolorSSD
+                                            struktura.rect = polaStatku
+                                            struktura.mojObrazek = obrazek
                                             struktura.rotacja = pozycjaStatku
                                             kolekcjaStatkow.Add(struktura)
 
                                             Dim struktura2 As warship2
                                             struktura2.statekFocus = 2
-                                            Dim testowa2 As List(Of Rectangle) = New List(Of Rectangle)
-                                            struktura2.rect = testowa2
-                                            struktura2.mojObrazek = kolorSSD2
+                                            Dim polaStatku2 As List(Of Rectangle) = New List(Of Rectangle)
+                                            struktura2.rect = polaStatku2
+                                            struktura2.mojObrazek = obrazek2
 
                                             kolekcjaStatkow2.Add(struktura2)
 
@@ -923,30 +923,30 @@ Public Class GraSieciowa
 
                                             Dim struktura As warship
                                             struktura.statekFocus = 3
-                                            Dim testowa As List(Of Rectangle) = New List(Of Rectangle)
-                                            testowa.Add(rects(i, j))
+                                            Dim polaStatku As List(Of Rectangle) = New List(Of Rectangle)
+                                            polaStatku.Add(rects(i, j))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
-                                                testowa.Add(rects(i, j + 1))
+                                                polaStatku.Add(rects(i, j + 1))
 
                                             Else
-                                                testowa.Add(rects(i + 1, j))
+                                                polaStatku.Add(rects(i + 1, j))
 
                                             End If
-                                            struktura.rect = testowa
-                                            struktura.mojObrazek = kolorSSD
+                                            struktura.rect = polaStatku
+                                            struktura.mojObrazek = obrazek
                                             struktura.rotacja = pozycjaStatku
                                             kolekcjaStatkow.Add(struktura)
                                             Dim struktura2 As warship2
                                             struktura2.statekFocus = 3
-                                            Dim testowa2 As List(Of Rectangle) = New List(Of Rectangle)
-                                            struktura2.rect = testowa2
-                                            struktura2.mojObrazek = kolorSSD2
+                                            Dim polaStatku2 As List(Of Rectangle) = New List(Of Rectangle)
+                                            struktura2.rect = polaStatku2
+                                            struktura2.mojObrazek = obrazek2
                                             kolekcjaStatkow2.Add(struktura2)
 
                                         End If
 
-                                        gX.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
-                                        gX2.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                        grafika.DrawImage(obrazek, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                        grafika2.DrawImage(obrazek, rects(i, j).Location.X, rects(i, j).Location.Y)
 
                                         czy_potwierdzona_wedycja = True
                                     End If
@@ -963,12 +963,12 @@ Public Class GraSieciowa
                             Cursor = Cursors.Arrow
                             jestemwedycji = False
                         End If
-                        bitglowna = bitxx
+                        bitglowna = bitmapa
 
                         DoubleBufferPanel1.BackgroundImage = bitglowna
-                        bitglownaGry = bitxx2
-                        gX.Dispose()
-                        gX2.Dispose()
+                        bitglownaGry = bitmapa2
+                        grafika.Dispose()
+                        grafika2.Dispose()
                         Refresh()
 
 
@@ -1616,8 +1616,8 @@ Public Class GraSieciowa
 
 
                 End If
-                Dim bitxx As Bitmap = New Bitmap(bitglowna)
-                Dim gX As Graphics = Graphics.FromImage(bitxx)
+                Dim bitmapa As Bitmap = New Bitmap(bitglowna)
+                Dim grafika As Graphics = Graphics.FromImage(bitmapa)
                 Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                 Dim czy_potwierdzona_wedycja As Boolean = False
@@ -1627,40 +1627,40 @@ Public Class GraSieciowa
                     For i As Integer = 0 To 9 Step 1
                         If rects(i, j).Location.X - 2 <= m.X And rects(i, j).Location.X + rects(i, j).Width + 2 >= m.X And rects(i, j).Location.Y - 2 <= m.Y And rects(i, j).Location.Y + rects(i, j).Height + 2 >= m.Y Then
                             If isShipPart(i, j) = False Then
-                                Dim kolorSSD As Bitmap = New Bitmap(wybranyStatek)
-                                Dim stage As Boolean = sprawdezczymozna(i, j)
-                                If stage = False Then
+                                Dim obrazek As Bitmap = New Bitmap(wybranyStatek)
+                                Dim czymozna As Boolean = sprawdezczymozna(i, j)
+                                If czymozna = False Then
                                     allowleftclick = True
-                                    For x As Integer = 0 To kolorSSD.Width - 1
-                                        For y As Integer = 0 To kolorSSD.Height - 1
-                                            Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                            If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                kolorSSD.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
+                                    For x As Integer = 0 To obrazek.Width - 1
+                                        For y As Integer = 0 To obrazek.Height - 1
+                                            Dim kolor As Color = obrazek.GetPixel(x, y)
+                                            If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                obrazek.SetPixel(x, y, Color.FromArgb(100, 0, 255, 0))
                                             End If
                                         Next
                                     Next
                                 Else
                                     allowleftclick = False
-                                    For x As Integer = 0 To kolorSSD.Width - 1
-                                        For y As Integer = 0 To kolorSSD.Height - 1
-                                            Dim dd As Color = kolorSSD.GetPixel(x, y)
-                                            If dd = Color.FromArgb(0, 0, 0, 0) Then
-                                                kolorSSD.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
+                                    For x As Integer = 0 To obrazek.Width - 1
+                                        For y As Integer = 0 To obrazek.Height - 1
+                                            Dim kolor As Color = obrazek.GetPixel(x, y)
+                                            If kolor = Color.FromArgb(0, 0, 0, 0) Then
+                                                obrazek.SetPixel(x, y, Color.FromArgb(100, 255, 0, 0))
                                             End If
                                         Next
                                     Next
                                 End If
                                 If pozycjaStatku = 1 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate270FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate270FlipX)
 
                                 ElseIf pozycjaStatku = 2 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate180FlipX)
 
                                 ElseIf pozycjaStatku = 3 Then
-                                    kolorSSD.RotateFlip(RotateFlipType.Rotate90FlipX)
+                                    obrazek.RotateFlip(RotateFlipType.Rotate90FlipX)
 
                                 End If
-                                gX.DrawImage(kolorSSD, rects(i, j).Location.X, rects(i, j).Location.Y)
+                                grafika.DrawImage(obrazek, rects(i, j).Location.X, rects(i, j).Location.Y)
 
                                 czy_potwierdzona_wedycja = True
                             End If
@@ -1677,8 +1677,8 @@ Public Class GraSieciowa
                     Cursor = Cursors.Arrow
                     jestemwedycji = False
                 End If
-                DoubleBufferPanel1.BackgroundImage = bitxx
-                gX.Dispose()
+                DoubleBufferPanel1.BackgroundImage = bitmapa
+                grafika.Dispose()
                 Refresh()
             End If
         End If
@@ -1701,20 +1701,20 @@ Public Class GraSieciowa
         Dim g As Graphics = Graphics.FromImage(bitglowna)
         Dim gGry As Graphics = Graphics.FromImage(bitglownaGry)
         Dim gg As Graphics = Graphics.FromImage(czystabitmapa)
-        Dim ccx As Integer = ran.Next(0, 4)
-        If ccx = 0 Then
+        Dim wybierzTlo As Integer = ran.Next(0, 4)
+        If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
             gGry.DrawImage(My.Resources.tlo1, 0, 0)
             gg.DrawImage(My.Resources.tlo1, 0, 0)
-        ElseIf ccx = 1 Then
+        ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
             gGry.DrawImage(My.Resources.tlo2, 0, 0)
             gg.DrawImage(My.Resources.tlo2, 0, 0)
-        ElseIf ccx = 2 Then
+        ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
             gGry.DrawImage(My.Resources.tlo3, 0, 0)
             gg.DrawImage(My.Resources.tlo3, 0, 0)
-        ElseIf ccx = 3 Then
+        ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
             gGry.DrawImage(My.Resources.tlo4, 0, 0)
             gg.DrawImage(My.Resources.tlo4, 0, 0)
@@ -1764,17 +1764,17 @@ Public Class GraSieciowa
         kolekcjaStatkow2.Clear()
         Dim g As Graphics = Graphics.FromImage(bitglowna2)
         Dim gg As Graphics = Graphics.FromImage(czystabitmapa2)
-        Dim ccx As Integer = ran.Next(0, 4)
-        If ccx = 0 Then
+        Dim wybierzTlo As Integer = ran.Next(0, 4)
+        If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
             gg.DrawImage(My.Resources.tlo1, 0, 0)
-        ElseIf ccx = 1 Then
+        ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
             gg.DrawImage(My.Resources.tlo2, 0, 0)
-        ElseIf ccx = 2 Then
+        ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
             gg.DrawImage(My.Resources.tlo3, 0, 0)
-        ElseIf ccx = 3 Then
+        ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
             gg.DrawImage(My.Resources.tlo4, 0, 0)
         End If
