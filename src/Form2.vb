@@ -98,22 +98,22 @@ Public Class Form2
         Dim g1 As Graphics = Graphics.FromImage(bitglownaGry)
         Dim g3 As Graphics = Graphics.FromImage(czystabitmapa)
 
-        Dim lu As Integer
+        Dim wybierzTlo As Integer
         ' Next(0, 4) returns 0–3, so exactly one background branch runs.
-        lu = ran.Next(0, 4)
-        If lu = 0 Then
+        wybierzTlo = ran.Next(0, 4)
+        If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
             g1.DrawImage(My.Resources.tlo1, 0, 0)
             g3.DrawImage(My.Resources.tlo1, 0, 0)
-        ElseIf lu = 1 Then
+        ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
             g1.DrawImage(My.Resources.tlo2, 0, 0)
             g3.DrawImage(My.Resources.tlo2, 0, 0)
-        ElseIf lu = 2 Then
+        ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
             g1.DrawImage(My.Resources.tlo3, 0, 0)
             g3.DrawImage(My.Resources.tlo3, 0, 0)
-        ElseIf lu = 3 Then
+        ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
             g1.DrawImage(My.Resources.tlo4, 0, 0)
             g3.DrawImage(My.Resources.tlo4, 0, 0)
@@ -331,7 +331,7 @@ Public Class Form2
                 If allowleftclick = True Then
                     'KLIKNIECIE LEWYM  PRZYCISKIEM LEWYM STAWIANIE JESLI MOZNA 
                     Dim tmp As Bitmap = New Bitmap(bitglowna)
-                    Dim gttt As Graphics = Graphics.FromImage(czystabitmapa)
+                    Dim grafikaCzysta As Graphics = Graphics.FromImage(czystabitmapa)
                     Dim g As Graphics = Graphics.FromImage(tmp)
                     Dim listapunktow As New List(Of Rectangle)
                     Dim czymamy As Boolean = False
@@ -359,58 +359,58 @@ Public Class Form2
                                         If statekFocus = 0 Then
                                             Dim item As warship
                                             item.statekFocus = 0
-                                            Dim liststtt As New List(Of Rectangle)
-                                            liststtt.Add(rects(x, y))
+                                            Dim polaStatku As New List(Of Rectangle)
+                                            polaStatku.Add(rects(x, y))
                                             ' The anchor cell is always first, and the others
                                             ' follow along the orientation. rect(0) is where the
                                             ' ship image's top-left corner is drawn, both here and
                                             ' when it is revealed after sinking.
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
-                                                liststtt.Add(rects(x, y + 1))
-                                                liststtt.Add(rects(x, y + 2))
-                                                liststtt.Add(rects(x, y + 3))
+                                                polaStatku.Add(rects(x, y + 1))
+                                                polaStatku.Add(rects(x, y + 2))
+                                                polaStatku.Add(rects(x, y + 3))
                                             Else
-                                                liststtt.Add(rects(x + 1, y))
-                                                liststtt.Add(rects(x + 2, y))
-                                                liststtt.Add(rects(x + 3, y))
+                                                polaStatku.Add(rects(x + 1, y))
+                                                polaStatku.Add(rects(x + 2, y))
+                                                polaStatku.Add(rects(x + 3, y))
                                             End If
-                                            item.rect = liststtt
+                                            item.rect = polaStatku
                                             item.mojObrazek = danyStatek
                                             kolekcjaStatkow.Add(item)
                                         ElseIf statekFocus = 1 Then
                                             Dim item As warship
                                             item.statekFocus = 1
-                                            Dim liststtt As New List(Of Rectangle)
-                                            liststtt.Add(rects(x, y))
+                                            Dim polaStatku As New List(Of Rectangle)
+                                            polaStatku.Add(rects(x, y))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
-                                                liststtt.Add(rects(x, y + 1))
-                                                liststtt.Add(rects(x, y + 2))
+                                                polaStatku.Add(rects(x, y + 1))
+                                                polaStatku.Add(rects(x, y + 2))
                                             Else
-                                                liststtt.Add(rects(x + 1, y))
-                                                liststtt.Add(rects(x + 2, y))
+                                                polaStatku.Add(rects(x + 1, y))
+                                                polaStatku.Add(rects(x + 2, y))
                                             End If
-                                            item.rect = liststtt
+                                            item.rect = polaStatku
                                             item.mojObrazek = danyStatek
                                             kolekcjaStatkow.Add(item)
                                         ElseIf statekFocus = 2 Then
                                             Dim item As warship
                                             item.statekFocus = 2
-                                            Dim liststtt As New List(Of Rectangle)
-                                            liststtt.Add(rects(x, y))
-                                            item.rect = liststtt
+                                            Dim polaStatku As New List(Of Rectangle)
+                                            polaStatku.Add(rects(x, y))
+                                            item.rect = polaStatku
                                             item.mojObrazek = danyStatek
                                             kolekcjaStatkow.Add(item)
                                         ElseIf statekFocus = 3 Then
                                             Dim item As warship
                                             item.statekFocus = 3
-                                            Dim liststtt As New List(Of Rectangle)
-                                            liststtt.Add(rects(x, y))
+                                            Dim polaStatku As New List(Of Rectangle)
+                                            polaStatku.Add(rects(x, y))
                                             If pozycjaStatku = 1 Or pozycjaStatku = 3 Then
-                                                liststtt.Add(rects(x, y + 1))
+                                                polaStatku.Add(rects(x, y + 1))
                                             Else
-                                                liststtt.Add(rects(x + 1, y))
+                                                polaStatku.Add(rects(x + 1, y))
                                             End If
-                                            item.rect = liststtt
+                                            item.rect = polaStatku
                                             item.mojObrazek = danyStatek
                                             kolekcjaStatkow.Add(item)
                                         End If
@@ -418,7 +418,7 @@ Public Class Form2
                                         ' The ship is also drawn into czystabitmapa, the clean
                                         ' base used for every redraw during play, so the player's
                                         ' ships stay visible on the board.
-                                        gttt.DrawImage(danyStatek, rects(x, y).Location.X, rects(x, y).Location.Y)
+                                        grafikaCzysta.DrawImage(danyStatek, rects(x, y).Location.X, rects(x, y).Location.Y)
                                         czymamy = True
                                     End If
                                 End If
@@ -437,7 +437,7 @@ Public Class Form2
                     bitglowna = tmp
                     DoubleBufferPanel1.BackgroundImage = bitglowna
                     g.Dispose()
-                    gttt.Dispose()
+                    grafikaCzysta.Dispose()
                     Me.Refresh()
                     My.Computer.Audio.Play(My.Resources.Shot, AudioPlayMode.Background)
                     'JESLI TO OSTATNI STATEK ZROB GUZIKA DO STARTU GRY
@@ -1096,18 +1096,18 @@ Public Class Form2
         kolekcjaStatkow2.Clear()
         Dim g As Graphics = Graphics.FromImage(bitglowna2)
         Dim g3 As Graphics = Graphics.FromImage(czystabitmapa2)
-        Dim lu As Integer
-        lu = ran.Next(0, 4)
-        If lu = 0 Then
+        Dim wybierzTlo As Integer
+        wybierzTlo = ran.Next(0, 4)
+        If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
             g3.DrawImage(My.Resources.tlo1, 0, 0)
-        ElseIf lu = 1 Then
+        ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
             g3.DrawImage(My.Resources.tlo2, 0, 0)
-        ElseIf lu = 2 Then
+        ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
             g3.DrawImage(My.Resources.tlo3, 0, 0)
-        ElseIf lu = 3 Then
+        ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
             g3.DrawImage(My.Resources.tlo4, 0, 0)
         End If
@@ -1170,7 +1170,7 @@ Public Class Form2
                 If e.Button = Windows.Forms.MouseButtons.Left Then
                     Dim czystabd As Bitmap = New Bitmap(czystabitmapa2)
                     Dim g As Graphics = Graphics.FromImage(czystabd)
-                    Dim gttt As Graphics = Graphics.FromImage(czystabitmapa2)
+                    Dim grafikaCzysta As Graphics = Graphics.FromImage(czystabitmapa2)
                     Dim czymamytrafienie As Boolean = False
                     Dim czystrzelil As Boolean = False
                     For y As Integer = 0 To 9
@@ -1228,7 +1228,7 @@ Public Class Form2
                                                                 Dim obrazek As Image = kolekcjaStatkow2(i).mojObrazek
                                                                 Dim obw As New Bitmap(obrazek)
                                                                 g.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
-                                                                gttt.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
+                                                                grafikaCzysta.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                             End If
                                                         End If
                                                     Next
@@ -1262,7 +1262,7 @@ Public Class Form2
                     Next
                     DoubleBufferPanel6.BackgroundImage = czystabd
                     g.Dispose()
-                    gttt.Dispose()
+                    grafikaCzysta.Dispose()
                     Me.Refresh()
                     '' TU KONCZE RYSOWANIE
                     If czystrzelil = True Then
@@ -1306,52 +1306,52 @@ Public Class Form2
 
         Dim sb3 = New Bitmap(DoubleBufferPanel7.Width, DoubleBufferPanel7.Height)
         Dim g2 As Graphics = Graphics.FromImage(sb3)
-        Dim yu As Integer = 0
-        Dim yu2 As Integer = 0
-        Dim yu3 As Integer = 0
-        Dim yu4 As Integer = 0
-        ' A ship counts as afloat while any of its cells is missing from trafione. yu4 totals the
-        ' afloat ships.
+        Dim trzymasztowce As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
+        Dim ileStatkow As Integer = 0
+        ' A ship counts as afloat while any of its cells is missing from trafione. ileStatkow totals
+        ' the afloat ships.
         For o As Integer = 1 To kolekcjaStatkow.Count
-            Dim [is] As Boolean = False
+            Dim plywa As Boolean = False
             For s As Integer = 0 To kolekcjaStatkow(o).rect.count - 1
                 If trafione.Contains(kolekcjaStatkow(o).rect(s)) = False Then
-                    [is] = True
+                    plywa = True
                     Exit For
                 End If
             Next
-            If [is] = True Then
+            If plywa = True Then
                 Dim statekk As Image
                 If kolekcjaStatkow(o).statekFocus = 0 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek4_mini
                     statekk.RotateFlip(RotateFlipType.Rotate270FlipX)
                     g2.DrawImage(statekk, 5, (sb3.Height \ 2))
                 ElseIf kolekcjaStatkow(o).statekFocus = 1 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek3_mini
                     statekk.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    g2.DrawImage(statekk, 5 + yu * (statekk.Width + 5), 2)
-                    yu += 1
+                    g2.DrawImage(statekk, 5 + trzymasztowce * (statekk.Width + 5), 2)
+                    trzymasztowce += 1
                 ElseIf kolekcjaStatkow(o).statekFocus = 2 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.Statek1_min
                     statekk.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    g2.DrawImage(statekk, sb3.Width - (statekk.Width) - (yu2 * statekk.Width), 2)
-                    yu2 += 1
+                    g2.DrawImage(statekk, sb3.Width - (statekk.Width) - (jednomasztowce * statekk.Width), 2)
+                    jednomasztowce += 1
                 ElseIf kolekcjaStatkow(o).statekFocus = 3 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek2_mini
                     statekk.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    g2.DrawImage(statekk, sb3.Width - (statekk.Width) - (yu3 * statekk.Width), (sb3.Height \ 2))
-                    yu3 += 1
+                    g2.DrawImage(statekk, sb3.Width - (statekk.Width) - (dwumasztowce * statekk.Width), (sb3.Height \ 2))
+                    dwumasztowce += 1
 
                 End If
             End If
         Next
         DoubleBufferPanel7.BackgroundImage = sb3
         g2.Dispose()
-        If yu4 = 0 Then
+        If ileStatkow = 0 Then
             'przegrana Gracza pierwszego...
             definitywnykoniec = True
             ' Timer7 slides the loss banner PictureBox8 in from the right.
@@ -1392,10 +1392,10 @@ Public Class Form2
 
         Dim sb3 = New Bitmap(DoubleBufferPanel8.Width, DoubleBufferPanel8.Height)
         Dim g2 As Graphics = Graphics.FromImage(sb3)
-        Dim yu As Integer = 0
-        Dim yu2 As Integer = 0
-        Dim yu3 As Integer = 0
-        Dim yu4 As Integer = 0
+        Dim trzymasztowce As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
+        Dim ileStatkow As Integer = 0
 
         For y As Integer = 1 To kolekcjaStatkow2.Count
             Dim czymamstatek As Boolean = False
@@ -1409,35 +1409,35 @@ Public Class Form2
             If czymamstatek Then
                 Dim statekk As Image
                 If kolekcjaStatkow2(y).statekFocus = 0 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek4_mini
                     statekk.RotateFlip(RotateFlipType.Rotate90FlipX)
                     g2.DrawImage(statekk, sb3.Width - statekk.Width - 5, (sb3.Height \ 2))
                 ElseIf kolekcjaStatkow2(y).statekFocus = 1 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek3_mini
                     statekk.RotateFlip(RotateFlipType.Rotate90FlipX)
-                    g2.DrawImage(statekk, sb3.Width - statekk.Width - 5 - yu * (statekk.Width + 5), 2)
-                    yu += 1
+                    g2.DrawImage(statekk, sb3.Width - statekk.Width - 5 - trzymasztowce * (statekk.Width + 5), 2)
+                    trzymasztowce += 1
                 ElseIf kolekcjaStatkow2(y).statekFocus = 2 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.Statek1_min
                     statekk.RotateFlip(RotateFlipType.Rotate90FlipX)
-                    g2.DrawImage(statekk, (yu2 * statekk.Width), 2)
-                    yu2 += 1
+                    g2.DrawImage(statekk, (jednomasztowce * statekk.Width), 2)
+                    jednomasztowce += 1
                 ElseIf kolekcjaStatkow2(y).statekFocus = 3 Then
-                    yu4 += 1
+                    ileStatkow += 1
                     statekk = My.Resources.statek2_mini
                     statekk.RotateFlip(RotateFlipType.Rotate90FlipX)
-                    g2.DrawImage(statekk, (yu3 * statekk.Width), (sb3.Height \ 2))
-                    yu3 += 1
+                    g2.DrawImage(statekk, (dwumasztowce * statekk.Width), (sb3.Height \ 2))
+                    dwumasztowce += 1
                 End If
             End If
         Next
         DoubleBufferPanel8.BackgroundImage = sb3
         g2.Dispose()
 
-        If yu4 = 0 Then
+        If ileStatkow = 0 Then
             'przegrana Gracza drugiego...
             definitywnykoniec = True
             Timer6.Start()
@@ -2336,8 +2336,8 @@ Public Class Form2
                 generujstatkiGracza2()
                 ' The first turn is a coin toss, since Next(0, 100) < 50 covers half of 0–99.
                 ' Timer1 is already stopped, so a long computer turn cannot replay this setup.
-                Dim uuu As Integer = ran.Next(0, 100)
-                If uuu < 50 Then
+                Dim kto As Integer = ran.Next(0, 100)
+                If kto < 50 Then
                     'strzela gracz1 jesli 
                     Gracz1Strzela()
                     Timer2.Start()
