@@ -569,18 +569,18 @@ Public Class Form1
                                                 trafione.Add(rects(row, col))
                                                 sprawdzpudlo = False
 
-                                                Dim cosik As Boolean = True
+                                                Dim zatopiony As Boolean = True
                                                 ' A ship is sunk when every one of its cells is in
                                                 ' trafione. Example: a three-cell ship whose other
                                                 ' two cells were hit earlier sinks on this shot.
                                                 For k2 As Integer = 0 To kolekcjaStatkow(i).rect.count - 1
                                                     If trafione.Contains(kolekcjaStatkow(i).rect(k2)) = False Then
-                                                        cosik = False
+                                                        zatopiony = False
                                                         Exit For
                                                     End If
                                                 Next
 
-                                                If cosik = True Then
+                                                If zatopiony = True Then
                                                     Dim img As Image = kolekcjaStatkow(i).mojObrazek
                                                     Dim bmrp As New Bitmap(img)
 
@@ -2161,15 +2161,15 @@ Public Class Form1
                                                 trafione2.Add(rects2(row, col))
                                                 sprawdzpudlo = False
 
-                                                Dim cosik As Boolean = True
+                                                Dim zatopiony As Boolean = True
                                                 For k2 As Integer = 0 To kolekcjaStatkow2(i).rect.count - 1
                                                     If trafione2.Contains(kolekcjaStatkow2(i).rect(k2)) = False Then
-                                                        cosik = False
+                                                        zatopiony = False
                                                         Exit For
                                                     End If
                                                 Next
 
-                                                If cosik = True Then
+                                                If zatopiony = True Then
                                                     Dim img As Image = kolekcjaStatkow2(i).mojObrazek
                                                     Dim bmrp As New Bitmap(img)
 
