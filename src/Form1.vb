@@ -81,7 +81,6 @@ Public Class Form1
     'Gify
     Dim listaPCB As New List(Of PictureBox)
     Dim licznikgifow As Integer = 0
-    Dim testIlosci As Integer = 0
 
 
 
@@ -178,7 +177,6 @@ Public Class Form1
             ' itself is untouched, so each move starts from the placed ships only.
             Dim temp As New Bitmap(bitglowna)
             Dim myGraphic As Graphics = Graphics.FromImage(temp)
-            Dim tempRectanglesArray As New List(Of Rectangle)
             Dim allowDraw As Boolean = False
 
             For col As Integer = 0 To 9
@@ -259,7 +257,6 @@ Public Class Form1
 
             ' In the shooting phase only the cursor changes: Hand over a cell not yet shot, Arrow
             ' elsewhere.
-            Dim tempPodParietyPodElementu As New Bitmap(bitglowna)
             Dim allowDraw As Boolean = False
 
             For col As Integer = 0 To 9
@@ -313,7 +310,6 @@ Public Class Form1
 
                 Dim temp As New Bitmap(bitglowna)
                 Dim myGraphic As Graphics = Graphics.FromImage(temp)
-                Dim tempRectanglesArray As New List(Of Rectangle)
                 Dim allowDraw As Boolean = False
 
                 For col As Integer = 0 To 9
@@ -381,7 +377,6 @@ Public Class Form1
                     'przykrywanie statku tłem
                     Dim temp As New Bitmap(bitglowna)
                     Dim myGraphic As Graphics = Graphics.FromImage(temp)
-                    Dim tempRectanglesArray As New List(Of Rectangle)
                     Dim allowDraw As Boolean = False
 
                     For col As Integer = 0 To 9
@@ -511,7 +506,7 @@ Public Class Form1
                     ' The result is thrown away. The call is made only for its side effect: it
                     ' disables and reddens the picker panel of any type whose quota the ship just
                     ' added has filled.
-                    Dim t As Boolean = sprawdezczymozna(0, 0)
+                    sprawdezczymozna(0, 0)
 
                 End If
             End If
@@ -582,7 +577,6 @@ Public Class Form1
 
                                                 If zatopiony = True Then
                                                     Dim img As Image = kolekcjaStatkow(i).mojObrazek
-                                                    Dim bmrp As New Bitmap(img)
 
                                                     ' The ship image is drawn at rect(0), the anchor,
                                                     ' the same place it was drawn during placement.
@@ -1381,7 +1375,6 @@ Public Class Form1
             Me.Refresh()
         Else
 
-            Dim tempPodParietyPodElementu As New Bitmap(bitglowna2)
             Dim allowDraw As Boolean = False
 
             For col As Integer = 0 To 9
@@ -2121,7 +2114,7 @@ Public Class Form1
                     My.Computer.Audio.Play(My.Resources.Shot, AudioPlayMode.Background)
                     ' Called only to refresh the picker panels after player 2's placement, as
                     ' above.
-                    Dim t As Boolean = sprawdezczymozna2(0, 0)
+                    sprawdezczymozna2(0, 0)
 
                 End If
             End If
@@ -2171,7 +2164,6 @@ Public Class Form1
 
                                                 If zatopiony = True Then
                                                     Dim img As Image = kolekcjaStatkow2(i).mojObrazek
-                                                    Dim bmrp As New Bitmap(img)
 
                                                     myGraphic.DrawImage(img, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                     myGraphic2.DrawImage(img, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)

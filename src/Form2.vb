@@ -159,7 +159,6 @@ Public Class Form2
             ' the cursor reverts.
             Dim tmp As Bitmap = New Bitmap(bitglowna)
             Dim g As Graphics = Graphics.FromImage(tmp)
-            Dim listapunktow As New List(Of Rectangle)
             Dim czymamy As Boolean = False
             For y As Integer = 0 To 9
                 For x As Integer = 0 To 9
@@ -261,7 +260,6 @@ Public Class Form2
                 '*************************************************
                 Dim tmp As Bitmap = New Bitmap(bitglowna)
                 Dim g2 As Graphics = Graphics.FromImage(tmp)
-                Dim listapunktow As New List(Of Rectangle)
                 Dim czymamy As Boolean = False
                 For y As Integer = 0 To 9
                     For x As Integer = 0 To 9
@@ -333,7 +331,6 @@ Public Class Form2
                     Dim tmp As Bitmap = New Bitmap(bitglowna)
                     Dim grafikaCzysta As Graphics = Graphics.FromImage(czystabitmapa)
                     Dim g As Graphics = Graphics.FromImage(tmp)
-                    Dim listapunktow As New List(Of Rectangle)
                     Dim czymamy As Boolean = False
                     For y As Integer = 0 To 9
                         For x As Integer = 0 To 9
@@ -451,7 +448,7 @@ Public Class Form2
                     End If
                     'WYLACZENIE JESLI PUNKT JEST NIEDOSTEPNY JAK STATEK JUZ OBJECT KOLIZJA..
 
-                    Dim czymamycos As Boolean = sprawdezczymozna(0, 0)
+                    sprawdezczymozna(0, 0)
 
                 End If
             End If
@@ -1226,7 +1223,6 @@ Public Class Form2
                                                             ' keeps the sunk ship revealed.
                                                             If czystatekzat = True Then
                                                                 Dim obrazek As Image = kolekcjaStatkow2(i).mojObrazek
-                                                                Dim obw As New Bitmap(obrazek)
                                                                 g.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                                 grafikaCzysta.DrawImage(obrazek, kolekcjaStatkow2(i).rect(0).Location.X, kolekcjaStatkow2(i).rect(0).Location.Y)
                                                             End If
@@ -1679,9 +1675,8 @@ Public Class Form2
                     ' by Rectangle value, not by grid index.
                     forread = rects(punkt.X, punkt.Y)
                     If trafione.Contains(forread) = False And listapudlo.Contains(forread) = False Then
-                        Dim pointer = punkt
                         Dim czymamy As Boolean = True
-                        If listaZatopionych.Contains(pointer) Then
+                        If listaZatopionych.Contains(punkt) Then
                             czymamy = False
                         End If
                         If czymamy = True Then

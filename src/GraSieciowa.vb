@@ -124,15 +124,11 @@ Public Class GraSieciowa
         Dim wysDaneOdbier As New SentOrReceivedData
         wysDaneOdbier.ActualBytes = actualMessage
 
-        Dim msgx() As Byte = actualMessage
-
         ReportDoneReceiving_CrossThread(wysDaneOdbier)
 
         Try
             'odsylamy 
-            klient.Send(msgx)
-            Dim wysDaneWysyl As New SentOrReceivedData
-            wysDaneWysyl.ActualBytes = msgx
+            klient.Send(actualMessage)
             klient.Close()
 
         Catch ex As Exception
@@ -334,7 +330,7 @@ Public Class GraSieciowa
         Dim trafiony As Boolean = False
         For q As Integer = 1 To kolekcjaStatkow.Count Step 1
             For s As Integer = 0 To kolekcjaStatkow.Item(q).rect.count - 1 Step 1
-                If CType(kolekcjaStatkow.Item(q).rect(s).location, Point) = rects(x, y).Location Then
+                If kolekcjaStatkow.Item(q).rect(s).location = rects(x, y).Location Then
                     trafiony = True
                     If listapcboxow1.Contains("wybierz" & rects(x, y).Location.X.ToString & "%" & rects(x, y).Location.Y.ToString & "%") = False Then
                         Dim obrazekTrafienia As PictureBox = New PictureBox
@@ -652,7 +648,6 @@ Public Class GraSieciowa
             If graZaczeta = False Then
                 Dim bitmapa As Bitmap = New Bitmap(bitglowna)
                 Dim grafika As Graphics = Graphics.FromImage(bitmapa)
-                Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                 Dim czy_potwierdzona_wedycja As Boolean = False
 
@@ -741,7 +736,6 @@ Public Class GraSieciowa
                     End If
                     Dim bitmapa As Bitmap = New Bitmap(bitglowna)
                     Dim grafika As Graphics = Graphics.FromImage(bitmapa)
-                    Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                     Dim czy_potwierdzona_wedycja As Boolean = False
 
@@ -811,10 +805,8 @@ Public Class GraSieciowa
                         Dim bitmapa2 As Bitmap = New Bitmap(bitglownaGry)
                         Dim grafika As Graphics = Graphics.FromImage(bitmapa)
                         Dim grafika2 As Graphics = Graphics.FromImage(bitmapa2)
-                        Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                         Dim czy_potwierdzona_wedycja As Boolean = False
-                        Dim czyrozmiesc As Boolean
                         For j As Integer = 0 To 9 Step 1
                             For i As Integer = 0 To 9 Step 1
 
@@ -981,7 +973,7 @@ Public Class GraSieciowa
                             Me.DoubleBufferPanel4.BackColor = Color.Red
                             Me.DoubleBufferPanel5.BackColor = Color.Red
                         End If
-                        czyrozmiesc = sprawdezczymozna(0, 0)
+                        sprawdezczymozna(0, 0)
                     End If
 
                 End If
@@ -1618,7 +1610,6 @@ Public Class GraSieciowa
                 End If
                 Dim bitmapa As Bitmap = New Bitmap(bitglowna)
                 Dim grafika As Graphics = Graphics.FromImage(bitmapa)
-                Dim trafionePola As List(Of Rectangle) = New List(Of Rectangle)
 
                 Dim czy_potwierdzona_wedycja As Boolean = False
                 Dim m As Point = DoubleBufferPanel1.PointToClient(Cursor.Position)
@@ -1806,7 +1797,6 @@ Public Class GraSieciowa
     Dim isShipPart2(,) As Boolean
 
     Private Sub DoubleBufferPanel6_MouseMove(sender As Object, e As MouseEventArgs) Handles DoubleBufferPanel6.MouseMove
-        Dim bit3 As Bitmap = New Bitmap(bitglowna2)
         Dim czy_potwierdzona_wedycja As Boolean = False
         For j As Integer = 0 To 9 Step 1
             For i As Integer = 0 To 9 Step 1
