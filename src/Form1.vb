@@ -1749,8 +1749,7 @@ Public Class Form1
 
             ' Phase two backs both boards off 5 px per tick. From 103 it takes 18 steps to reach
             ' 13, by which time the other board is back at 666, and the next tick stops the timer.
-            ' Both boards are then snapped to their designer locations, which the wheel offsets
-            ' depend on.
+            ' Both boards are then snapped to their designer locations.
             If DoubleBufferPanel1.Location.X <= 13 Then
                 Timer1.Stop()
 
