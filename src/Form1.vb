@@ -2544,20 +2544,20 @@ Public Class Form1
 
         For i As Integer = 1 To kolekcjaStatkow.Count
 
-            ' czytrafiono turns True as soon as a ship has a cell not yet hit. It therefore means
-            ' "still afloat", and only such ships are drawn and counted in ile.
-            Dim czytrafiono As Boolean = False
+            ' plywa turns True as soon as a ship has a cell not yet hit. Only ships still afloat
+            ' are drawn and counted in ile.
+            Dim plywa As Boolean = False
             Dim ile2 As Integer
             ile2 = (kolekcjaStatkow(i).rect.count - 1)
 
             For j As Integer = 0 To ile2
                 If trafione.Contains(kolekcjaStatkow(i).rect(j)) = False Then
-                    czytrafiono = True
+                    plywa = True
                     Exit For
                 End If
 
             Next
-            If czytrafiono = True Then
+            If plywa = True Then
                 If kolekcjaStatkow(i).statekFocus = 0 Then
                     ' Icon layout in the strip: the four-cell ship at the left of the lower half,
                     ' three-cell ships left to right along the top, one-cell ships leftward from
@@ -2648,15 +2648,15 @@ Public Class Form1
         For i As Integer = 1 To kolekcjaStatkow2.Count
 
 
-                Dim czytrafiono As Boolean = False
+                Dim plywa As Boolean = False
                 Dim ile2 As Integer = kolekcjaStatkow2(i).rect.count - 1
                 For j As Integer = 0 To ile2
                     If trafione2.Contains(kolekcjaStatkow2(i).rect(j)) = False Then
-                        czytrafiono = True
+                        plywa = True
                         Exit For
                     End If
                 Next
-                If czytrafiono = True Then
+                If plywa = True Then
                     If kolekcjaStatkow2(i).statekFocus = 0 Then
                         ile += 1
                         Dim img As Image = My.Resources.statek4_mini

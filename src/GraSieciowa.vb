@@ -1691,24 +1691,24 @@ Public Class GraSieciowa
         kolekcjaStatkow.Clear()
         Dim g As Graphics = Graphics.FromImage(bitglowna)
         Dim gGry As Graphics = Graphics.FromImage(bitglownaGry)
-        Dim gg As Graphics = Graphics.FromImage(czystabitmapa)
+        Dim grafikaCzysta As Graphics = Graphics.FromImage(czystabitmapa)
         Dim wybierzTlo As Integer = ran.Next(0, 4)
         If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
             gGry.DrawImage(My.Resources.tlo1, 0, 0)
-            gg.DrawImage(My.Resources.tlo1, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo1, 0, 0)
         ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
             gGry.DrawImage(My.Resources.tlo2, 0, 0)
-            gg.DrawImage(My.Resources.tlo2, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo2, 0, 0)
         ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
             gGry.DrawImage(My.Resources.tlo3, 0, 0)
-            gg.DrawImage(My.Resources.tlo3, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo3, 0, 0)
         ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
             gGry.DrawImage(My.Resources.tlo4, 0, 0)
-            gg.DrawImage(My.Resources.tlo4, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo4, 0, 0)
         End If
         ReDim rects(9, 9)
         ReDim rectsgranicy(9, 9)
@@ -1730,7 +1730,7 @@ Public Class GraSieciowa
         DoubleBufferPanel1.BackgroundImage = bitglowna
         g.Dispose()
         gGry.Dispose()
-        gg.Dispose()
+        grafikaCzysta.Dispose()
         Refresh()
     End Sub
     Dim wybranyStatek As Image = My.Resources.statek4_mini
@@ -1754,20 +1754,20 @@ Public Class GraSieciowa
         kolekcjaStatkow2 = New Microsoft.VisualBasic.Collection
         kolekcjaStatkow2.Clear()
         Dim g As Graphics = Graphics.FromImage(bitglowna2)
-        Dim gg As Graphics = Graphics.FromImage(czystabitmapa2)
+        Dim grafikaCzysta As Graphics = Graphics.FromImage(czystabitmapa2)
         Dim wybierzTlo As Integer = ran.Next(0, 4)
         If wybierzTlo = 0 Then
             g.DrawImage(My.Resources.tlo1, 0, 0)
-            gg.DrawImage(My.Resources.tlo1, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo1, 0, 0)
         ElseIf wybierzTlo = 1 Then
             g.DrawImage(My.Resources.tlo2, 0, 0)
-            gg.DrawImage(My.Resources.tlo2, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo2, 0, 0)
         ElseIf wybierzTlo = 2 Then
             g.DrawImage(My.Resources.tlo3, 0, 0)
-            gg.DrawImage(My.Resources.tlo3, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo3, 0, 0)
         ElseIf wybierzTlo = 3 Then
             g.DrawImage(My.Resources.tlo4, 0, 0)
-            gg.DrawImage(My.Resources.tlo4, 0, 0)
+            grafikaCzysta.DrawImage(My.Resources.tlo4, 0, 0)
         End If
         ReDim rects2(9, 9)
         ReDim rectsgranicy2(9, 9)
@@ -1825,9 +1825,9 @@ Public Class GraSieciowa
         If graZaczeta = True And koniecgry = False Then
             If e.Button = MouseButtons.Left Then
 
-                Dim gg As Byte() = ConnectSendReceive(System.Text.Encoding.UTF8.GetBytes("%1"), adresIpKlienta, gport)
+                Dim odpowiedz As Byte() = ConnectSendReceive(System.Text.Encoding.UTF8.GetBytes("%1"), adresIpKlienta, gport)
 
-                If gg Is Nothing Then
+                If odpowiedz Is Nothing Then
 
                     MessageBox.Show("Nastąpił problem z połączeniem.....")
 
@@ -1868,20 +1868,20 @@ Public Class GraSieciowa
     Private Sub generujstatkiGracza1()
         Dim bitmapaPaska As Bitmap = New Bitmap(DoubleBufferPanel7.Width, DoubleBufferPanel7.Height)
         Dim grafikaPaska As Graphics = Graphics.FromImage(bitmapaPaska)
-        Dim LastButtomTwoPosition As Integer = 0
-        Dim LastButtomThreePosition As Integer = 0
-        Dim LastButtomFourPosition As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim trzymasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
         Dim ileStatkow As Integer = 0
         For i As Integer = 1 To kolekcjaStatkow.Count Step 1
 
-            Dim jesttrafiony_lub_nie As Boolean = False
+            Dim plywa As Boolean = False
             For j As Integer = 0 To kolekcjaStatkow.Item(i).rect.count - 1 Step 1
                 If trafione.Contains(kolekcjaStatkow.Item(i).rect(j)) = False Then
-                    jesttrafiony_lub_nie = True
+                    plywa = True
                     Exit For
                 End If
             Next
-            If jesttrafiony_lub_nie = True Then
+            If plywa = True Then
                 If kolekcjaStatkow.Item(i).statekFocus = 0 Then
                     ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek4_mini
@@ -1891,20 +1891,20 @@ Public Class GraSieciowa
                     ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek3_mini
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    grafikaPaska.DrawImage(gragrafik, 5 + LastButtomThreePosition * (gragrafik.Width + 5), 2)
-                    LastButtomThreePosition += 1
+                    grafikaPaska.DrawImage(gragrafik, 5 + trzymasztowce * (gragrafik.Width + 5), 2)
+                    trzymasztowce += 1
                 ElseIf kolekcjaStatkow.Item(i).statekFocus = 2 Then
                     ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.Statek1_min
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
-                    LastButtomTwoPosition += 1
+                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - jednomasztowce * gragrafik.Width, 2 + gragrafik.Height)
+                    jednomasztowce += 1
                 ElseIf kolekcjaStatkow.Item(i).statekFocus = 3 Then
                     ileStatkow += 1
                     Dim gragrafik As Image = My.Resources.statek2_mini
                     gragrafik.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - LastButtomFourPosition * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
-                    LastButtomFourPosition += 1
+                    grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - dwumasztowce * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
+                    dwumasztowce += 1
                 End If
             End If
         Next
@@ -1947,9 +1947,9 @@ Public Class GraSieciowa
     Private Sub generujstatkiGracza2()
         Dim bitmapaPaska As Bitmap = New Bitmap(DoubleBufferPanel8.Width, DoubleBufferPanel8.Height)
         Dim grafikaPaska As Graphics = Graphics.FromImage(bitmapaPaska)
-        Dim LastButtomTwoPosition As Integer = 0
-        Dim LastButtomThreePosition As Integer = 0
-        Dim LastButtomFourPosition As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim trzymasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
         Dim ileStatkow As Integer = 0
         For i As Integer = 1 To kolekcjaStatkow2.Count Step 1
             If kolekcjaStatkow2.Item(i).statekFocus = 0 Then
@@ -1961,20 +1961,20 @@ Public Class GraSieciowa
                 ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.statek3_mini
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - 5 - LastButtomThreePosition * (gragrafik.Width + 5), 2)
-                LastButtomThreePosition += 1
+                grafikaPaska.DrawImage(gragrafik, bitmapaPaska.Width - gragrafik.Width - 5 - trzymasztowce * (gragrafik.Width + 5), 2)
+                trzymasztowce += 1
             ElseIf kolekcjaStatkow2.Item(i).statekFocus = 2 Then
                 ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.Statek1_min
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                grafikaPaska.DrawImage(gragrafik, LastButtomTwoPosition * gragrafik.Width, 2 + gragrafik.Height)
-                LastButtomTwoPosition += 1
+                grafikaPaska.DrawImage(gragrafik, jednomasztowce * gragrafik.Width, 2 + gragrafik.Height)
+                jednomasztowce += 1
             ElseIf kolekcjaStatkow2.Item(i).statekFocus = 3 Then
                 ileStatkow += 1
                 Dim gragrafik As Image = My.Resources.statek2_mini
                 gragrafik.RotateFlip(RotateFlipType.Rotate90FlipX)
-                grafikaPaska.DrawImage(gragrafik, LastButtomFourPosition * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
-                LastButtomFourPosition += 1
+                grafikaPaska.DrawImage(gragrafik, dwumasztowce * gragrafik.Width, CInt((bitmapaPaska.Height) / 2))
+                dwumasztowce += 1
             End If
         Next
         DoubleBufferPanel8.BackgroundImage = bitmapaPaska
