@@ -1412,7 +1412,7 @@ Public Class Form1
     ''' </summary>
     Private Function sprawdezczymozna(ByVal i As Integer, ByVal j As Integer) As Boolean
         ' sprawdzenie czy mozna dokonczyc statek
-        Dim dwu As Integer = 0
+        Dim ileTegoTypu As Integer = 0
         Dim koniec As Integer = kolekcjaStatkow.Count
         For x As Integer = 1 To koniec
             ' mamy dokonczony czterodzielny statek a chcemy ustawic trzy lub dwudzielny
@@ -1424,27 +1424,27 @@ Public Class Form1
                 End If
             ElseIf statekFocus = 1 Then
                 If kolekcjaStatkow(x).statekFocus = 1 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 2 Then
+                If ileTegoTypu = 2 Then
                     DoubleBufferPanel4.Enabled = False
                     DoubleBufferPanel4.BackColor = Color.Red
                     Return True
                 End If
             ElseIf statekFocus = 2 Then
                 If kolekcjaStatkow(x).statekFocus = 2 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 4 Then
+                If ileTegoTypu = 4 Then
                     DoubleBufferPanel3.Enabled = False
                     DoubleBufferPanel3.BackColor = Color.Red
                     Return True
                 End If
             ElseIf statekFocus = 3 Then
                 If kolekcjaStatkow(x).statekFocus = 3 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 3 Then
+                If ileTegoTypu = 3 Then
                     DoubleBufferPanel2.Enabled = False
                     DoubleBufferPanel2.BackColor = Color.Red
                     Return True
@@ -1568,7 +1568,7 @@ Public Class Form1
     ''' </summary>
     Private Function sprawdezczymozna2(ByVal i As Integer, ByVal j As Integer) As Boolean
         ' sprawdzenie czy mozna dokonczyc statek
-        Dim dwu As Integer = 0
+        Dim ileTegoTypu As Integer = 0
         Dim koniec As Integer = kolekcjaStatkow2.Count
         For x As Integer = 1 To koniec
             If statekFocus = 0 Then
@@ -1579,27 +1579,27 @@ Public Class Form1
                 End If
             ElseIf statekFocus = 1 Then
                 If kolekcjaStatkow2(x).statekFocus = 1 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 2 Then
+                If ileTegoTypu = 2 Then
                     DoubleBufferPanel4.Enabled = False
                     DoubleBufferPanel4.BackColor = Color.Red
                     Return True
                 End If
             ElseIf statekFocus = 2 Then
                 If kolekcjaStatkow2(x).statekFocus = 2 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 4 Then
+                If ileTegoTypu = 4 Then
                     DoubleBufferPanel3.Enabled = False
                     DoubleBufferPanel3.BackColor = Color.Red
                     Return True
                 End If
             ElseIf statekFocus = 3 Then
                 If kolekcjaStatkow2(x).statekFocus = 3 Then
-                    dwu += 1
+                    ileTegoTypu += 1
                 End If
-                If dwu = 3 Then
+                If ileTegoTypu = 3 Then
                     DoubleBufferPanel2.Enabled = False
                     DoubleBufferPanel2.BackColor = Color.Red
                     Return True

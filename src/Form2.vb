@@ -856,7 +856,7 @@ Public Class Form2
     ''' </summary>
     Private Function sprawdezczymozna(ByVal i As Integer, ByVal j As Integer) As Boolean
 
-        Dim liczstatkow2ow As Integer = 0
+        Dim ileTegoTypu As Integer = 0
 
         ' Ships are counted in the 1-based Collection, and the method returns as soon as the count
         ' hits the type's limit: one four-cell, two three-cell, four one-cell, three two-cell.
@@ -871,9 +871,9 @@ Public Class Form2
             End If
             If statekFocus = 1 Then
                 If kolekcjaStatkow(l).statekFocus = 1 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 2 Then
+                If ileTegoTypu = 2 Then
                     DoubleBufferPanel4.Enabled = False
 
                     DoubleBufferPanel4.BackColor = Color.Red
@@ -882,9 +882,9 @@ Public Class Form2
             End If
             If statekFocus = 2 Then
                 If kolekcjaStatkow(l).statekFocus = 2 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 4 Then
+                If ileTegoTypu = 4 Then
                     DoubleBufferPanel3.Enabled = False
 
                     DoubleBufferPanel3.BackColor = Color.Red
@@ -893,9 +893,9 @@ Public Class Form2
             End If
             If statekFocus = 3 Then
                 If kolekcjaStatkow(l).statekFocus = 3 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 3 Then
+                If ileTegoTypu = 3 Then
                     DoubleBufferPanel2.Enabled = False
 
                     DoubleBufferPanel2.BackColor = Color.Red
@@ -1134,7 +1134,7 @@ Public Class Form2
 
     Private Sub DoubleBufferPanel6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DoubleBufferPanel6.MouseMove
         Dim tmp As Bitmap = New Bitmap(bitglowna2)
-        Dim bx As Boolean = False
+        Dim czymamy As Boolean = False
         For y As Integer = 0 To 9
             For x As Integer = 0 To 9
                 ' The hover test uses exact bounds (Left to Left+40), so the 5-px gutters between
@@ -1142,13 +1142,13 @@ Public Class Form2
                 If rects2(x, y).Location.X <= e.X And rects2(x, y).Location.X + rects2(x, y).Width >= e.X Then
                     If rects2(x, y).Location.Y <= e.Y And rects2(x, y).Location.Y + rects2(x, y).Height >= e.Y Then
                         If listapudlo2.Contains(rects2(x, y)) = False And trafione2.Contains(rects2(x, y)) = False Then
-                            bx = True
+                            czymamy = True
                         End If
                     End If
                 End If
             Next
         Next
-        If bx = True Then
+        If czymamy = True Then
             Me.Cursor = Cursors.Hand
             jestemwedycji2 = True
         Else
@@ -1690,8 +1690,8 @@ Public Class Form2
             ' Redraws always start from czystabitmapa, which holds the background and the player's
             ' ships, so the board is rebuilt from the hit and miss lists each time.
             Dim gs As Graphics = Graphics.FromImage(sbf)
-            Dim pela As Boolean = False
-            Dim czyta As Boolean = True
+            Dim trafiony As Boolean = False
+            Dim pudlo As Boolean = True
             ' 100 is a sentinel. The collection never holds more than 10 ships, so 100 is never a
             ' real 1-based index.
             Dim identyfikatorstatku As Integer = 100 'default liczba niedostepna by graczja 
@@ -1702,7 +1702,7 @@ Public Class Form2
                     If kolekcjaStatkow(i).rect(z).location = forread.Location Then
                         'to jest to samo 
                         'teraz jego punkty dookola statku a potem cala figue 
-                        pela = True
+                        trafiony = True
                         Dim pcb As New PictureBox
                         pcb.Size = New Size(40, 40)
                         pcb.BackColor = Color.White
@@ -1761,14 +1761,14 @@ Public Class Form2
                             listaZatopionych.AddRange(listaTrafionych)
                             identyfikatorstatku = i
                         End If
-                        czyta = False
+                        pudlo = False
                         Exit For
                     End If
                 Next
             Next
-            ' czyta stays True only when no ship cell matched, so only water cells ever enter
+            ' pudlo stays True only when no ship cell matched, so only water cells ever enter
             ' listapudlo.
-            If czyta = True Then
+            If pudlo = True Then
                 listapudlo.Add(forread)
             End If
             ' The sunk ship is removed only after the search loop has finished. Collection.Remove
@@ -1809,7 +1809,7 @@ Public Class Form2
             generujstatkiGracza1()
             ' On a miss, the turn passes to the player. On a hit, the computer fires again by
             ' recursion. The depth is bounded by the player's 20 ship cells.
-            If pela = False Then
+            If trafiony = False Then
                 'strzela gracz1 do gracza 2 
                 Gracz1Strzela()
                 My.Computer.Audio.Play(My.Resources.Hit, AudioPlayMode.Background)
@@ -1841,7 +1841,7 @@ Public Class Form2
     ''' fields statekFocus and pozycjaStatku2, so the body reads the arguments.
     ''' </summary>
     Public Function sprawdezczymozna2(ByVal i As Integer, ByVal j As Integer, ByVal statekFocus As Integer, ByVal pozycjaStatku2 As Integer) As Boolean
-        Dim liczstatkow2ow As Integer = 0
+        Dim ileTegoTypu As Integer = 0
         For l As Integer = 1 To kolekcjaStatkow2.Count
             If statekFocus = 0 Then
                 If kolekcjaStatkow2(l).statekFocus = 0 Then
@@ -1850,25 +1850,25 @@ Public Class Form2
             End If
             If statekFocus = 1 Then
                 If kolekcjaStatkow2(l).statekFocus = 1 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 2 Then
+                If ileTegoTypu = 2 Then
                     Return True
                 End If
             End If
             If statekFocus = 2 Then
                 If kolekcjaStatkow2(l).statekFocus = 2 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 4 Then
+                If ileTegoTypu = 4 Then
                     Return True
                 End If
             End If
             If statekFocus = 3 Then
                 If kolekcjaStatkow2(l).statekFocus = 3 Then
-                    liczstatkow2ow += 1
+                    ileTegoTypu += 1
                 End If
-                If liczstatkow2ow = 3 Then
+                If ileTegoTypu = 3 Then
                     Return True
                 End If
 

@@ -1423,7 +1423,7 @@ Public Class GraSieciowa
     Dim pozycjaStatku As Integer = 0
     Dim jestemwedycji As Boolean = False
     Private Function sprawdezczymozna(ByVal i As Integer, ByVal j As Integer) As Boolean
-        Dim co As Integer = 0
+        Dim ileTegoTypu As Integer = 0
         For h As Integer = 1 To kolekcjaStatkow.Count Step 1
 
 
@@ -1441,10 +1441,10 @@ Public Class GraSieciowa
 
                 If kolekcjaStatkow.Item(h).statekFocus = 1 Then
 
-                    co += 1
+                    ileTegoTypu += 1
                 End If
 
-                If co = 2 Then
+                If ileTegoTypu = 2 Then
                     Me.DoubleBufferPanel4.Enabled = False
                     Me.DoubleBufferPanel4.BackColor = Color.Red
                     Return True
@@ -1454,9 +1454,9 @@ Public Class GraSieciowa
             If statekFocus = 2 Then
                 If kolekcjaStatkow.Item(h).statekFocus = 2 Then
 
-                    co += 1
+                    ileTegoTypu += 1
                 End If
-                If co = 4 Then
+                If ileTegoTypu = 4 Then
                     Me.DoubleBufferPanel3.Enabled = False
                     Me.DoubleBufferPanel3.BackColor = Color.Red
                     Return True
@@ -1466,9 +1466,9 @@ Public Class GraSieciowa
             If statekFocus = 3 Then
                 If kolekcjaStatkow.Item(h).statekFocus = 3 Then
 
-                    co += 1
+                    ileTegoTypu += 1
                 End If
-                If co = 3 Then
+                If ileTegoTypu = 3 Then
                     Me.DoubleBufferPanel2.Enabled = False
                     Me.DoubleBufferPanel2.BackColor = Color.Red
                     Return True
