@@ -2536,10 +2536,10 @@ Public Class Form1
         Dim buf As New Bitmap(DoubleBufferPanel7.Width, DoubleBufferPanel7.Height)
 
         Dim gtm As Graphics = Graphics.FromImage(buf)
-        Dim i2 As Integer = 0
+        Dim trzymasztowce As Integer = 0
 
-        Dim i3 As Integer = 0
-        Dim i4 As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
         Dim ile As Integer = 0
 
         For i As Integer = 1 To kolekcjaStatkow.Count
@@ -2571,20 +2571,20 @@ Public Class Form1
                     ile += 1
                     Dim img As Image = My.Resources.statek3_mini
                     img.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gtm.DrawImage(img, 5 + i2 * (img.Width + 5), 2)
-                    i2 += 1
+                    gtm.DrawImage(img, 5 + trzymasztowce * (img.Width + 5), 2)
+                    trzymasztowce += 1
                 ElseIf kolekcjaStatkow(i).statekFocus = 2 Then
                     ile += 1
                     Dim img As Image = My.Resources.Statek1_min
                     img.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gtm.DrawImage(img, buf.Width - img.Width - i3 * img.Width, 2)
-                    i3 += 1
+                    gtm.DrawImage(img, buf.Width - img.Width - jednomasztowce * img.Width, 2)
+                    jednomasztowce += 1
                 ElseIf kolekcjaStatkow(i).statekFocus = 3 Then
                     ile += 1
                     Dim img As Image = My.Resources.statek2_mini
                     img.RotateFlip(RotateFlipType.Rotate270FlipX)
-                    gtm.DrawImage(img, buf.Width - img.Width - i4 * img.Width, CInt(buf.Height / 2))
-                    i4 += 1
+                    gtm.DrawImage(img, buf.Width - img.Width - dwumasztowce * img.Width, CInt(buf.Height / 2))
+                    dwumasztowce += 1
                 End If
 
             End If
@@ -2639,10 +2639,10 @@ Public Class Form1
         Dim buf As New Bitmap(DoubleBufferPanel8.Width, DoubleBufferPanel8.Height)
         Dim gtm As Graphics = Graphics.FromImage(buf)
 
-        Dim i2 As Integer = 0
+        Dim trzymasztowce As Integer = 0
 
-        Dim i3 As Integer = 0
-        Dim i4 As Integer = 0
+        Dim jednomasztowce As Integer = 0
+        Dim dwumasztowce As Integer = 0
         Dim ile As Integer = 0
 
         For i As Integer = 1 To kolekcjaStatkow2.Count
@@ -2666,20 +2666,20 @@ Public Class Form1
                         ile += 1
                         Dim img As Image = My.Resources.statek3_mini
                         img.RotateFlip(RotateFlipType.Rotate90FlipX)
-                        gtm.DrawImage(img, buf.Width - img.Width - 5 - i2 * (img.Width + 5), 2)
-                        i2 += 1
+                        gtm.DrawImage(img, buf.Width - img.Width - 5 - trzymasztowce * (img.Width + 5), 2)
+                        trzymasztowce += 1
                     ElseIf kolekcjaStatkow2(i).statekFocus = 2 Then
                         ile += 1
                         Dim img As Image = My.Resources.Statek1_min
                         img.RotateFlip(RotateFlipType.Rotate90FlipX)
-                        gtm.DrawImage(img, i3 * img.Width, 2)
-                        i3 += 1
+                        gtm.DrawImage(img, jednomasztowce * img.Width, 2)
+                        jednomasztowce += 1
                     ElseIf kolekcjaStatkow2(i).statekFocus = 3 Then
                         ile += 1
                         Dim img As Image = My.Resources.statek2_mini
                         img.RotateFlip(RotateFlipType.Rotate90FlipX)
-                        gtm.DrawImage(img, i4 * img.Width, CInt(buf.Height / 2))
-                        i4 += 1
+                        gtm.DrawImage(img, dwumasztowce * img.Width, CInt(buf.Height / 2))
+                        dwumasztowce += 1
                     End If
                 End If
 
